@@ -1,0 +1,61 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents trvHistory As System.Windows.Forms.TreeView
+    Friend WithEvents cmsHistory As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tabPlacards As System.Windows.Forms.TabPage
+    Friend WithEvents picLarge As System.Windows.Forms.PictureBox
+    Friend WithEvents btnPlacards1 As System.Windows.Forms.Button
+    Friend WithEvents ERGToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents lblTextLarge As System.Windows.Forms.Label
+    Friend WithEvents btnRail As System.Windows.Forms.Button
+    Friend WithEvents btnRoad As System.Windows.Forms.Button
+    Friend WithEvents btnPlacards2 As System.Windows.Forms.Button
+    Friend WithEvents tabWhitePages As System.Windows.Forms.TabPage
+    Friend WithEvents pnlRail As System.Windows.Forms.Panel
+    Friend WithEvents pnlPlacards1 As System.Windows.Forms.Panel
+    Friend WithEvents pnlRoad As System.Windows.Forms.Panel
+    Friend WithEvents pnlPlacards2 As System.Windows.Forms.Panel
+    Friend WithEvents imglstplacardbtns As System.Windows.Forms.ImageList
+    Friend WithEvents picIzone As System.Windows.Forms.PictureBox
+    Friend WithEvents picZone As System.Windows.Forms.PictureBox
+    Friend WithEvents ppreviewGuide As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents pdocGuide As System.Drawing.Printing.PrintDocument
+    Friend WithEvents rtbGuidePage As Global.WELVITIA.RichTextBoxPrintCtrl
+    Friend WithEvents rtbPrint As Global.WELVITIA.RichTextBoxPrintCtrl
+    Friend WithEvents lblTOC As System.Windows.Forms.Label
+    Friend WithEvents tsbtnBlueOrder As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnOrangePage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnRail As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnRoad As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnTIH As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnWater As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnChemical As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnClearSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents pnlTOC As System.Windows.Forms.Panel
+    Friend WithEvents lblFloat As System.Windows.Forms.Label
+    Friend WithEvents tsbtnAdvSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents pnlSearch As System.Windows.Forms.Panel
+    Friend WithEvents lblField As System.Windows.Forms.Label
+    Friend WithEvents btnClearSearch As System.Windows.Forms.Button
+    Friend WithEvents rdaAnd As System.Windows.Forms.RadioButton
+    Friend WithEvents rdaOr As System.Windows.Forms.RadioButton
+    Friend WithEvents lblCriteria As System.Windows.Forms.Label
+    Friend WithEvents txtCriteria As System.Windows.Forms.TextBox
+    Friend WithEvents btnAdd As System.Windows.Forms.Button
+    Friend WithEvents cmbSearchField As System.Windows.Forms.ComboBox
+    Friend WithEvents btnCloseSearch As System.Windows.Forms.Button
+    Friend WithEvents HowToUseERGToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblFootnote As System.Windows.Forms.Label
+    Friend WithEvents ppreviewWhite As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents pdocWhite As System.Drawing.Printing.PrintDocument
+    Friend WithEvents pnlDocument As System.Windows.Forms.Panel
+    Friend WithEvents txtxtDocument As TXTextControl.TextControl
+    Friend WithEvents tslblSearch As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents cmsDataGridView As System.Windows.Forms.ContextMenuStrip
+
+End Class
