@@ -348,7 +348,9 @@ Partial Public Class frmMain
 
         printPreviewDialogInstance.ShowIcon = False
         Dim printButtons As ToolStrip
-        printButtons = CType(printPreviewDialogInstance.Controls(1), ToolStrip)
+        ' Mono's dialog has its own tool bar, not a ToolStrip, and keeps its own captions.
+        printButtons = TryCast(printPreviewDialogInstance.Controls(1), ToolStrip)
+        If printButtons Is Nothing Then Exit Sub
 
         Select Case selectedLanguage
             ' English only replaces the close and page captions; the other tooltips keep the

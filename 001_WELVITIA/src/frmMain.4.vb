@@ -44,12 +44,14 @@ Partial Public Class frmMain
         WELVITIAMessage = New frmMessageBox
 
         '---a style used by name of materials
-        dgvCellstyle = New DataGridViewCellStyle
+        ' Each style starts from its grid's own, since Mono does not fill a grid's empty font and
+        ' colours from the grid as .NET does.
+        dgvCellstyle = New DataGridViewCellStyle(dgvBlue.DefaultCellStyle)
         ' Two selection styles are prepared. The first gets light grey selection colours and goes
         ' to the name list grid (dgvBlue). The second gets dark sea green and is shared by the
         ' TIH, water and chemical grids. Their colours are filled in further down, before the
         ' styles are assigned to the grids.
-        dgvCellstyle2 = New DataGridViewCellStyle
+        dgvCellstyle2 = New DataGridViewCellStyle(dgvTIH.DefaultCellStyle)
 
         '---create the stack
         WaterStack = New Stack
@@ -286,8 +288,8 @@ Partial Public Class frmMain
                 ToolStripStatusLabel1.Text = "Loading Guide Pages into memory"
 
                 'add zone images
-                picZone.Image = Image.FromFile(Application.StartupPath & "\english\pazone.gif")
-                picIzone.Image = Image.FromFile(Application.StartupPath & "\english\izone.gif")
+                picZone.Image = Image.FromFile(Application.StartupPath & "/english/pazone.gif")
+                picIzone.Image = Image.FromFile(Application.StartupPath & "/english/izone.gif")
 
                 btnAdd.Text = "Add"
                 btnClearSearch.Text = "Clear"
@@ -642,8 +644,8 @@ Partial Public Class frmMain
                 ToolStripStatusLabel1.Text = "Chargement des pages guides en memoire"
 
                 'add zone images
-                picZone.Image = Image.FromFile(Application.StartupPath & "\francais\pazone.gif")
-                picIzone.Image = Image.FromFile(Application.StartupPath & "\francais\izone.gif")
+                picZone.Image = Image.FromFile(Application.StartupPath & "/francais/pazone.gif")
+                picIzone.Image = Image.FromFile(Application.StartupPath & "/francais/izone.gif")
 
                 ' The French table of contents uses the same structure as the English one: title
                 ' rows IndianRed with noaction, keyword rows blue, document rows pointing into the
@@ -1007,8 +1009,8 @@ Partial Public Class frmMain
                 ToolStripStatusLabel1.Text = "Guía de Páginas carga en la memoria"
 
                 'add zone images
-                picZone.Image = Image.FromFile(Application.StartupPath & "\espanol\pazone.gif")
-                picIzone.Image = Image.FromFile(Application.StartupPath & "\espanol\izone.gif")
+                picZone.Image = Image.FromFile(Application.StartupPath & "/espanol/pazone.gif")
+                picIzone.Image = Image.FromFile(Application.StartupPath & "/espanol/izone.gif")
 
                 ' The Spanish table of contents has the same 31 entries, events and order as the
                 ' other languages, with document paths in the espanol folder.
@@ -1325,6 +1327,10 @@ Partial Public Class frmMain
         '**************************************************************
         'Data grid views linking
         '**************************************************************
+
+        ' Mono makes a grid's columns anew when its handle is created, which would undo the
+        ' formatting below on the tabs not shown yet, so those handles are made first.
+        Dim gridHandles() As IntPtr = {dgvTIH.Handle, dgvWater.Handle, dgvChemical.Handle}
 
         '----blue DGV
 

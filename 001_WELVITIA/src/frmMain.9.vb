@@ -466,6 +466,47 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' Adds each image row of the "images" table to its placard panel through AddImage.
+    ''' </summary>
+    Private Sub LoadImages()
+        Dim ERGImage As clsERGImage
+
+        For Each imageRow As DataRow In WELVITIAData.GetDataSet.Tables("images").Select("image_type_cd='image'")
+            ERGImage = New clsERGImage
+            ' Image.FromFile takes no backslashes under Mono, so the path is joined with Path.Combine.
+            ERGImage.ERGImage = Image.FromFile(IO.Path.Combine(Application.StartupPath, imageRow("file_name_txt").ToString))
+            ERGImage.ERGSmall = New Size(imageRow("width"), imageRow("height"))
+            ERGImage.ERGLarge = New Size(imageRow("large_width"), imageRow("large_height"))
+            ERGImage.ERGPanel = imageRow("panel_num")
+            ERGImage.ERGXCoord = imageRow("x_coord")
+            ERGImage.ERGYCoord = imageRow("y_coord")
+            ERGImage.ERGGuideNumber = imageRow("guide_number_cd").ToString
+            AddImage(ERGImage)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Adds each label row of the "images" table in the selected language to its placard panel
+    ''' through AddLabel.
+    ''' </summary>
+    Private Sub LoadPlacardText()
+        Dim ERGLabel As clsERGLabel
+
+        For Each labelRow As DataRow In WELVITIAData.GetDataSet.Tables("images").Select("image_type_cd='label' and language_cd='" & selectedLanguage & "'")
+            ERGLabel = New clsERGLabel
+            ERGLabel.ERGLabelText = labelRow("label_txt").ToString
+            ERGLabel.ERGSize = New Size(labelRow("width"), labelRow("height"))
+            ERGLabel.ERGPanel = labelRow("panel_num")
+            ERGLabel.ERGXCoord = labelRow("x_coord")
+            ERGLabel.ERGYCoord = labelRow("y_coord")
+            ERGLabel.ERGFontSize = labelRow("font_size")
+            ERGLabel.ERGBold = (labelRow("bold_ind") = 1)
+            ERGLabel.ERGCentered = (labelRow("centered_ind") = 1)
+            AddLabel(ERGLabel)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Builds a label for one placard-screen text item from clsERGLabel: size, Arial at the given
     ''' size in bold or regular, position, alignment and text. ERGPanel picks the host panel: 1 and
     ''' 2 for the two placard panels, 3 for rail and 4 for road. Any other value leaves the label

@@ -58,7 +58,7 @@ Public Class clsTIH
                 ' A unit of feet is shortened to ft, and any other unit is appended as it is after
                 ' a space; for example 100 with feet gives 100 ft.
                 SmallIsoColumnNameU.Expression = "iif(siimperialunit='feet',siimperial + ' ft',siimperial + ' ' + siimperialunit)"
-                SmallIsoColumnNameU.ColumnName = "SIIMPERIALU"
+                SmallIsoColumnNameU.ColumnName = "siimperialu"
                 TIHDataTable.Columns.Add(SmallIsoColumnNameU)
 
                 '' Define LIIMPERIALU column using the TIHDataTable
@@ -67,7 +67,7 @@ Public Class clsTIH
                 ' Follows the same rule as SIIMPERIALU, but uses the liimperial and liimperialunit
                 ' columns.
                 LargeIsoColumnNameU.Expression = "iif(liimperialunit='feet',liimperial + ' ft', liimperial + ' ' + liimperialunit)"
-                LargeIsoColumnNameU.ColumnName = "LIIMPERIALU"
+                LargeIsoColumnNameU.ColumnName = "liimperialu"
                 TIHDataTable.Columns.Add(LargeIsoColumnNameU)
 
             Catch ex As Exception

@@ -1,0 +1,36 @@
+Imports WELVITIA
+
+''' <summary>
+''' Starts the main window as My.Application does, from the program's folder, over copies of its
+''' data file and settings file in a folder of its own.
+''' </summary>
+Friend Module MainWindow
+
+    Function StartMainWindow(Optional ByVal language As String = "ENG") As frmMain
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        File.Copy(Path.Combine(Application.StartupPath, "ERG2008.sdf"), Path.Combine(folder, "ERG2008.sdf"))
+        File.WriteAllText(Path.Combine(folder, "ERG2008.xml"), File.ReadAllText(Path.Combine(Application.StartupPath, "ERG2008.xml")).Replace(">ENG<", ">" & language & "<"))
+        Environment.CurrentDirectory = folder
+
+        Dim form As frmMain = WELVITIA.My.MyProject.Forms.frmMain
+        form.Show()
+        ' The guide pages load in the background; the language menu opens when they are in.
+        Do Until form.EnglishToolStripMenuItem.Enabled Or form.FrenchToolStripMenuItem.Enabled Or form.SpanishToolStripMenuItem.Enabled
+            Application.DoEvents()
+        Loop
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Closes the main window and disposes the forms it leaves open, such as the hidden splash,
+    ''' whose finalizers would otherwise fail under Mono when the tests end.
+    ''' </summary>
+    Sub CloseMainWindow(ByVal form As frmMain)
+        form.Close()
+        For Each openForm As Form In Application.OpenForms.Cast(Of Form).ToList
+            openForm.Dispose()
+        Next
+    End Sub
+
+End Module
