@@ -12,7 +12,19 @@ Friend Module MainWindow
         File.Copy(Path.Combine(Application.StartupPath, "ERG2008.sdf"), Path.Combine(folder, "ERG2008.sdf"))
         File.WriteAllText(Path.Combine(folder, "ERG2008.xml"), File.ReadAllText(Path.Combine(Application.StartupPath, "ERG2008.xml")).Replace(">ENG<", ">" & language & "<"))
         Environment.CurrentDirectory = folder
+        Return ShowMainWindow()
+    End Function
 
+    ''' <summary>
+    ''' Closes the main window and starts it again over the same files.
+    ''' </summary>
+    Function RestartMainWindow(ByVal form As frmMain) As frmMain
+        CloseMainWindow(form)
+        Return ShowMainWindow()
+    End Function
+
+    Private Function ShowMainWindow() As frmMain
+        CloseOpenForms()
         Dim form As frmMain = WELVITIA.My.MyProject.Forms.frmMain
         form.Show()
         ' The guide pages load in the background; the language menu opens when they are in.
@@ -24,10 +36,17 @@ Friend Module MainWindow
 
     ''' <summary>
     ''' Closes the main window and disposes the forms it leaves open, such as the hidden splash,
-    ''' whose finalizers would otherwise fail under Mono when the tests end.
+    ''' whose finalizers would otherwise fail under Mono when the tests end. A new start does the
+    ''' same for a window that a failed test left open.
     ''' </summary>
     Sub CloseMainWindow(ByVal form As frmMain)
         form.Close()
+        CloseOpenForms()
+        AnsweredBoxes.ForEach(Sub(box) box.Dispose())
+        AnsweredBoxes.Clear()
+    End Sub
+
+    Private Sub CloseOpenForms()
         For Each openForm As Form In Application.OpenForms.Cast(Of Form).ToList
             openForm.Dispose()
         Next

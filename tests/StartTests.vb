@@ -4,11 +4,10 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartsWithTheSplashAndFillsTheMainWindow()
-        Dim splashes As Integer = Application.OpenForms.OfType(Of frmWelcome).Count
         Dim form As frmMain = StartMainWindow()
 
-        Assert.Equal(splashes + 1, Application.OpenForms.OfType(Of frmWelcome).Count)
-        Assert.False(Application.OpenForms.OfType(Of frmWelcome).Last.Visible)
+        ' The splash was shown, then hidden.
+        Assert.False(Application.OpenForms.OfType(Of frmWelcome).Single.Visible)
         Assert.True(form.Visible And form.TabControl1.Visible)
         Assert.Equal(8, form.dgvBlue.RowCount)
         Assert.Equal("Mixed load, unidentified cargo", form.dgvBlue("dangerous_good_name_txt", 0).Value)

@@ -622,7 +622,7 @@ Partial Public Class frmMain
     ''' The match is on the exact display text in any of the three languages, unlike btnAdd_Click's
     ''' lower-cased match.
     ''' </summary>
-    Private Sub cmbSearchField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbSearchField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSearchField.SelectedIndexChanged
         Select Case cmbSearchField.Text
             Case "Name of Material", "Nom de la matière", "Nombre del material"
                 rdaOr.Enabled = True

@@ -197,9 +197,9 @@ Partial Public Class frmMain
                 ' becomes lastSubCategory, so a later real subcategory is detected as a change.
                 If lastSubCategory <> "-1" Then
                     If Not lastWasBullet Then
-                        ' The separator is a 1 half-point, underlined tab reaching the 10275 twip
-                        ' stop, which draws a thin line across the page between two subsections.
-                        footnoteText = footnoteText & "\pard\tx10275\cf2\fs1\highlight4\ul\tab\ul0\par" & vbCrLf
+                        ' The separator is a 1 point (Mono takes no smaller), underlined tab reaching the
+                        ' 10275 twip stop, which draws a thin line across the page between two subsections.
+                        footnoteText = footnoteText & "\pard\tx10275\cf2\fs2\highlight4\ul\tab\ul0\par" & vbCrLf
                     End If
                     footnoteText = footnoteText & "\cf2\fs24\highlight3\b " & guideSentence.SubCategory.ToString() & "\b0\par" & vbCrLf
                     lastWasBullet = False
@@ -742,6 +742,8 @@ Partial Public Class frmMain
         ' Saving the choice in My.Settings keeps the language for the next start of the program.
         My.Settings.language = language
         pagesLoaded = False
+        ' Initialize's SetUnits reads the units in use from the button's Tag, as ReadXML leaves it.
+        tsbtnUnits.Tag = appUnits
 
         GC.Collect()
         Initialize()

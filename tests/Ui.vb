@@ -1,0 +1,66 @@
+Imports System.Reflection
+Imports WELVITIA
+
+''' <summary>
+''' Raises the events that a user's clicks and keys raise, and answers the message boxes they open.
+''' </summary>
+Friend Module Ui
+
+    ''' <summary>
+    ''' Calls a control's protected On... method, which raises its event to the handlers the form joined.
+    ''' </summary>
+    Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+        Application.DoEvents()
+    End Sub
+
+    Sub DoubleClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
+        Raise(grid, "OnCellMouseDoubleClick", New DataGridViewCellMouseEventArgs(column, row, 1, 1, New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)))
+    End Sub
+
+    Sub TypeSearch(ByVal form As frmMain, ByVal text As String)
+        form.tstxtSearch.Text = text
+        Raise(form.tstxtSearch, "OnKeyUp", New KeyEventArgs(Keys.A))
+    End Sub
+
+    Sub ClickNode(ByVal tree As TreeView, ByVal node As TreeNode, ByVal button As MouseButtons)
+        Raise(tree, "OnMouseDown", New MouseEventArgs(button, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0))
+    End Sub
+
+    ''' <summary>
+    ''' The message boxes answered, disposed with the main window: Mono fails to finalize the forms
+    ''' that the program leaves undisposed.
+    ''' </summary>
+    Friend ReadOnly AnsweredBoxes As New List(Of Form)
+
+    ''' <summary>
+    ''' Runs the action and answers each message box it shows, in order, with its accept (True) or
+    ''' cancel (False) button; returns their texts.
+    ''' </summary>
+    Function Answering(ByVal answers() As Boolean, ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim pending As New Queue(Of Boolean)(answers)
+        Dim answerer As New Timer With {.Interval = 50}
+        AddHandler answerer.Tick,
+            Sub(sender, e)
+                ' A box shown with ShowDialog has no result until it is answered.
+                For Each box As frmMessageBox In Application.OpenForms.OfType(Of frmMessageBox).Where(Function(f) f.Visible And f.DialogResult = DialogResult.None).ToList
+                    texts.Add(box.txtMessage.Text)
+                    AnsweredBoxes.Add(box)
+                    If pending.Dequeue() Then box.btnAccept.PerformClick() Else box.btnCancel.PerformClick()
+                Next
+            End Sub
+        answerer.Start()
+        Try
+            action()
+        Finally
+            answerer.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    Function Column(ByVal grid As DataGridView, ByVal name As String) As List(Of String)
+        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(name).Value.ToString).ToList
+    End Function
+
+End Module
