@@ -93,6 +93,7 @@ Public Class SettingsTests
         Assert.Equal("Nombre del material", form.dgvBlue.Columns("dangerous_good_name_txt").HeaderText)
         Assert.Equal("Toxigás B ( NIP 9003) ", form.UcGuidePageTitle1.lblChemical.Text)
         Assert.Equal("MATERIALES DE EJEMPLO - GUÍA 124", form.UcGuidePageTitle1.lblSubtitle.Text)
+        Assert.Contains("PELIGROS POTENCIALES" & vbTab & vbLf & "INCENDIO O EXPLOSIÓN" & vbLf & "· Texto de ejemplo de los peligros de la guía 124.", form.rtbGuidePage.Text)
         Assert.Equal("Toxigás B", form.UcTIH1.rtbMaterial.Text)
         Assert.Equal("60 m", form.UcTIH1.txtSmallIsolate.Text)
 

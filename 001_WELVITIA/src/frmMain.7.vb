@@ -249,6 +249,8 @@ Partial Public Class frmMain
         footnoteText = footnoteText.Replace("<b>", "\b ")
         footnoteText = footnoteText.Replace("</b>", "\b0 ")
 
+        ' Mono reads an RTF string as ASCII, so the characters beyond it are written as \u escapes.
+        footnoteText = System.Text.RegularExpressions.Regex.Replace(footnoteText, "[^\x00-\x7F]", Function(m) "\u" & AscW(m.Value) & "?")
         rtbGuidePage.Rtf = footnoteText
         rtbGuidePage.BackColor = Color.White
         ' Places the caret at offset 1 with nothing selected, near the start of the new text.

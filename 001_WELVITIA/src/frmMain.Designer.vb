@@ -161,6 +161,7 @@ Partial Class frmMain
         '
         Me.tstxtSearch.Name = "tstxtSearch"
         Me.tstxtSearch.Size = New System.Drawing.Size(100, 25)
+        Me.tstxtSearch.TextBox.MinimumSize = New System.Drawing.Size(100, 25) 'Mono sizes the box to its text
         '
         'ToolStripSeparator1
         '
@@ -697,6 +698,7 @@ Partial Class frmMain
         'lblFootnote
         '
         Me.lblFootnote.AutoSize = True
+        Me.lblFootnote.UseCompatibleTextRendering = True 'Mono draws no text in a bordered, auto-sized label otherwise
         Me.lblFootnote.BackColor = System.Drawing.Color.White
         Me.lblFootnote.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblFootnote.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
