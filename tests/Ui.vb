@@ -59,6 +59,38 @@ Friend Module Ui
         Return texts
     End Function
 
+    ''' <summary>
+    ''' Runs the action and closes each print preview it shows; returns how many it showed.
+    ''' </summary>
+    Function Previewing(ByVal action As Action) As Integer
+        Dim shown As Integer
+        Dim closer As New Timer With {.Interval = 50}
+        AddHandler closer.Tick,
+            Sub(sender, e)
+                For Each preview As PrintPreviewDialog In Application.OpenForms.OfType(Of PrintPreviewDialog).Where(Function(f) f.Visible).ToList
+                    shown += 1
+                    preview.Close()
+                Next
+            End Sub
+        closer.Start()
+        Try
+            action()
+        Finally
+            closer.Dispose()
+        End Try
+        Return shown
+    End Function
+
+    ''' <summary>
+    ''' The pages that a document prints, as the print preview draws them.
+    ''' </summary>
+    Function PrintedPages(ByVal document As Printing.PrintDocument) As Bitmap()
+        Dim controller As New Printing.PreviewPrintController
+        document.PrintController = controller
+        document.Print()
+        Return controller.GetPreviewPageInfo().Select(Function(page) CType(page.Image, Bitmap)).ToArray
+    End Function
+
     Function Column(ByVal grid As DataGridView, ByVal name As String) As List(Of String)
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(name).Value.ToString).ToList
     End Function

@@ -236,8 +236,9 @@ Partial Public Class frmMain
                     ' Set the data of the Clipboard to the Bitmap object
                     Clipboard.SetDataObject(aBitmap)
 
-                    ' Paste the image into the print text box
-                    rtbPrint.Paste()
+                    ' Paste the image into the print text box; Mono's clipboard holds no images, so it
+                    ' is handed over directly.
+                    rtbPrint.Paste(aBitmap)
                     targetGraphics = Nothing
                     aBitmap = Nothing
                     bitMapGraphics = Nothing
@@ -270,7 +271,7 @@ Partial Public Class frmMain
 
                     ' Set the data of the Clipboard to the Bitmap object
                     Clipboard.SetDataObject(aBitmap, False)
-                    rtbPrint.Paste()
+                    rtbPrint.Paste(aBitmap)
                     targetGraphics = Nothing
                     aBitmap = Nothing
                     bitMapGraphics = Nothing
@@ -787,11 +788,13 @@ Partial Public Class frmMain
     ''' Leaving either the floating label or the TOC panel hides the floating label.
     ''' </summary>
     Private Sub lblFloat_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFloat.MouseLeave
-        lblFloat.Visible = False
+        ' Mono also raises these leaves when the floating label appears under the pointer, so the
+        ' label stays while the pointer is over it.
+        lblFloat.Visible = lblFloat.Bounds.Contains(tabWhitePages.PointToClient(MousePosition))
     End Sub
 
     Private Sub pnlTOC_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlTOC.MouseLeave
-        lblFloat.Visible = False
+        lblFloat.Visible = lblFloat.Bounds.Contains(tabWhitePages.PointToClient(MousePosition))
     End Sub
 #End Region
 

@@ -154,8 +154,8 @@ Partial Public Class frmMain
     ''' it.
     ''' </summary>
     Private Sub txtxtDocument_HypertextLinkClicked(ByVal sender As Object, ByVal e As HypertextLinkEventArgs) Handles txtxtDocument.HypertextLinkClicked
-        'open link in default browser
-        System.Diagnostics.Process.Start(e.HypertextLink.Target)
+        'open link in default browser; Mono opens no link by itself, so xdg-open, the desktop's shell, is called
+        System.Diagnostics.Process.Start("xdg-open", e.HypertextLink.Target)
     End Sub
 
     Private Sub tsmiRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiRefresh.Click

@@ -466,6 +466,7 @@ Partial Class frmMain
         'lblFloat
         '
         Me.lblFloat.AutoSize = True
+        Me.lblFloat.UseCompatibleTextRendering = True 'Mono draws no text in a bordered, auto-sized label otherwise
         Me.lblFloat.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lblFloat.Location = New System.Drawing.Point(202, 3)
         Me.lblFloat.Name = "lblFloat"
