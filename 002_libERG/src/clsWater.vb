@@ -24,7 +24,6 @@ Public Class clsWater
                     waterMaterial.UN = waterRow("un_number").ToString
                     waterMaterial.GuideNumber = waterRow("guide_number_cd").ToString
                     waterMaterial.Name = waterRow("dangerous_good_name_txt").ToString
-                    waterMaterial.Water = True
                     ' An empty gas column is DBNull and adds no gas.
                     For gas As Integer = 1 To 3
                         If Not waterRow("gasDGID_" & gas) Is DBNull.Value Then
