@@ -312,7 +312,7 @@ Partial Public Class frmMain
     ''' Resets the previewed document to StandardPrintController each time a preview dialog
     ''' activates; sender must be a PrintPreviewDialog.
     ''' </summary>
-    Private Sub docPrintPreview_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub docPrintPreview_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles ppreviewGuide.Activated, ppreviewWhite.Activated
         CType(sender, PrintPreviewDialog).Document.PrintController = New Printing.StandardPrintController
     End Sub
 
