@@ -84,7 +84,6 @@ Namespace TXTextControl
             MyBase.ReadOnly = True
         End Sub
 
-
         Public Shadows WriteOnly Property BorderStyle As BorderStyle
             Set(ByVal value As BorderStyle)
                 MyBase.BorderStyle = Windows.Forms.BorderStyle.None
