@@ -27,12 +27,18 @@ Friend Module MainWindow
         CloseOpenForms()
         Dim form As frmMain = WELVITIA.My.MyProject.Forms.frmMain
         form.Show()
-        ' The guide pages load in the background; the language menu opens when they are in.
+        WaitForGuidePages(form)
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' The guide pages load in the background; the language menu opens when they are in.
+    ''' </summary>
+    Sub WaitForGuidePages(ByVal form As frmMain)
         Do Until form.EnglishToolStripMenuItem.Enabled Or form.FrenchToolStripMenuItem.Enabled Or form.SpanishToolStripMenuItem.Enabled
             Application.DoEvents()
         Loop
-        Return form
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Closes the main window and disposes the forms it leaves open, such as the hidden splash,

@@ -85,9 +85,7 @@ Public Class SettingsTests
 
         ' The item shown and the units stay.
         form.SpanishToolStripMenuItem.PerformClick()
-        Do Until form.EnglishToolStripMenuItem.Enabled
-            Application.DoEvents()
-        Loop
+        WaitForGuidePages(form)
         Assert.Equal("Archivo", form.FileToolStripMenuItem.Text)
         Assert.True(form.SpanishToolStripMenuItem.Checked)
         Assert.Equal("Nombre del material", form.dgvBlue.Columns("dangerous_good_name_txt").HeaderText)
