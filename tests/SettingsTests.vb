@@ -5,6 +5,8 @@ Imports WELVITIA
 ''' </summary>
 Public Class SettingsTests
 
+    Private ReadOnly ImperialColumns As String() = {"un_number", "NameCircumstance", "siimperialu", "spdimperial", "spnimperial", "liimperialu", "lpdimperial", "lpnimperial"}
+
     <Fact>
     Public Sub UnitsSwitchTheDistancesAndSetTheDefault()
         Dim form As frmMain = StartMainWindow()
@@ -17,6 +19,7 @@ Public Class SettingsTests
         Assert.True(form.dgvTIH.Columns("siimperialu").Visible)
         Assert.False(form.dgvTIH.Columns("simetric").Visible)
         Assert.Equal("100 ft", form.dgvTIH("siimperialu", 0).FormattedValue)
+        Assert.Equal(ImperialColumns, VisibleColumns(form.dgvTIH))
         Assert.True(form.ImperialToolStripMenuItem.Checked)
 
         form.MetricToolStripMenuItem.PerformClick()
@@ -29,7 +32,7 @@ Public Class SettingsTests
         Assert.Contains("<unit>IMPERIAL</unit>", File.ReadAllText("ERG2008.xml"))
         form = RestartMainWindow(form)
         Assert.True(form.ImperialToolStripMenuItem.Checked)
-        Assert.True(form.dgvTIH.Columns("spdimperial").Visible)
+        Assert.Equal(ImperialColumns, VisibleColumns(form.dgvTIH))
         CloseMainWindow(form)
     End Sub
 

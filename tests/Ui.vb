@@ -91,6 +91,10 @@ Friend Module Ui
         Return controller.GetPreviewPageInfo().Select(Function(page) CType(page.Image, Bitmap)).ToArray
     End Function
 
+    Function VisibleColumns(ByVal grid As DataGridView) As String()
+        Return grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.Name).ToArray
+    End Function
+
     Function Column(ByVal grid As DataGridView, ByVal name As String) As List(Of String)
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(name).Value.ToString).ToList
     End Function

@@ -440,20 +440,21 @@ Partial Public Class frmMain
                 dgvTIH.Columns("lpdimperial").Visible = True
                 dgvTIH.Columns("lpnimperial").Visible = True
 
-                ' Imperial columns get explicit display indexes 2 to 7, right after un_number at 0
-                ' and NameCircumstance at 1, which are set further down.
+                ' Each imperial column takes the display index of its hidden metric column, so they
+                ' follow un_number and NameCircumstance, which are set further down, in metric order.
+                ' Mono does not shift the other columns but may put either of the two first.
                 dgvTIH.Columns("siimperialu").Width = 79
-                dgvTIH.Columns("siimperialu").DisplayIndex = 2
+                dgvTIH.Columns("siimperialu").DisplayIndex = dgvTIH.Columns("simetric").DisplayIndex
                 dgvTIH.Columns("spdimperial").Width = 72
-                dgvTIH.Columns("spdimperial").DisplayIndex = 3
+                dgvTIH.Columns("spdimperial").DisplayIndex = dgvTIH.Columns("spdmetric").DisplayIndex
                 dgvTIH.Columns("spnimperial").Width = 74
-                dgvTIH.Columns("spnimperial").DisplayIndex = 4
+                dgvTIH.Columns("spnimperial").DisplayIndex = dgvTIH.Columns("spnmetric").DisplayIndex
                 dgvTIH.Columns("liimperialu").Width = 75
-                dgvTIH.Columns("liimperialu").DisplayIndex = 5
+                dgvTIH.Columns("liimperialu").DisplayIndex = dgvTIH.Columns("limetric").DisplayIndex
                 dgvTIH.Columns("lpdimperial").Width = 75
-                dgvTIH.Columns("lpdimperial").DisplayIndex = 6
+                dgvTIH.Columns("lpdimperial").DisplayIndex = dgvTIH.Columns("lpdmetric").DisplayIndex
                 dgvTIH.Columns("lpnimperial").Width = 75
-                dgvTIH.Columns("lpnimperial").DisplayIndex = 7
+                dgvTIH.Columns("lpnimperial").DisplayIndex = dgvTIH.Columns("lpnmetric").DisplayIndex
 
                 dgvTIH.Columns("siimperialu").DefaultCellStyle.Alignment = DataGridViewContentAlignment.TopCenter
                 dgvTIH.Columns("spdimperial").DefaultCellStyle.Alignment = DataGridViewContentAlignment.TopCenter
