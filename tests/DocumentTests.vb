@@ -90,6 +90,17 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
+    Public Sub PreviewPrintButtonPrintsTheGuidePageOnce()
+        Dim form As frmMain = StartMainWindow()
+        DoubleClickCell(form.dgvTIH, 0, 0)
+        Dim printed As Integer
+        AddHandler form.pdocGuide.EndPrint, Sub(sender, e) printed += If(form.pdocGuide.PrintController.IsPreview, 0, 1)
+        Previewing(Sub() form.PrintToolStripMenuItem.PerformClick(), pressPrint:=True)
+        Assert.Equal(1, printed)
+        CloseMainWindow(form)
+    End Sub
+
+    <Fact>
     Public Sub PrintsTheOpenDocument()
         Dim form As frmMain = StartMainWindow()
         form.TabControl1.SelectedTab = form.tabWhitePages

@@ -60,15 +60,23 @@ Friend Module Ui
     End Function
 
     ''' <summary>
-    ''' Runs the action and closes each print preview it shows; returns how many it showed.
+    ''' Runs the action and closes each print preview it shows, after pressing its print button
+    ''' when asked; returns how many it showed.
     ''' </summary>
-    Function Previewing(ByVal action As Action) As Integer
+    Function Previewing(ByVal action As Action, Optional ByVal pressPrint As Boolean = False) As Integer
         Dim shown As Integer
         Dim closer As New Timer With {.Interval = 50}
         AddHandler closer.Tick,
             Sub(sender, e)
                 For Each preview As PrintPreviewDialog In Application.OpenForms.OfType(Of PrintPreviewDialog).Where(Function(f) f.Visible).ToList
                     shown += 1
+                    If pressPrint Then
+                        ' Drawn as the user sees it, then the first button of Mono's tool bar.
+                        Dim buttons As ToolBar = CType(preview.Controls(0), ToolBar)
+                        preview.PrintPreviewControl.InvalidatePreview()
+                        preview.Refresh()
+                        Raise(buttons, "OnButtonClick", New ToolBarButtonClickEventArgs(buttons.Buttons(0)))
+                    End If
                     preview.Close()
                 Next
             End Sub

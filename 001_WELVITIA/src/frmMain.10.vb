@@ -349,9 +349,14 @@ Partial Public Class frmMain
 
         printPreviewDialogInstance.ShowIcon = False
         Dim printButtons As ToolStrip
-        ' Mono's dialog has its own tool bar, not a ToolStrip, and keeps its own captions.
+        ' Mono's dialog has its own tool bar, not a ToolStrip, and keeps its own captions. Its
+        ' print button prints nothing, so it is joined here, once, to monoPrintButton_Click.
         printButtons = TryCast(printPreviewDialogInstance.Controls(1), ToolStrip)
-        If printButtons Is Nothing Then Exit Sub
+        If printButtons Is Nothing Then
+            RemoveHandler CType(printPreviewDialogInstance.Controls(0), ToolBar).ButtonClick, AddressOf monoPrintButton_Click
+            AddHandler CType(printPreviewDialogInstance.Controls(0), ToolBar).ButtonClick, AddressOf monoPrintButton_Click
+            Exit Sub
+        End If
 
         Select Case selectedLanguage
             ' English only replaces the close and page captions; the other tooltips keep the
@@ -394,6 +399,20 @@ Partial Public Class frmMain
         End Select
         printButtons = Nothing
 
+    End Sub
+
+    ''' <summary>
+    ''' Prints the previewed document when the first button (Tag 0) of Mono's preview tool bar is
+    ''' clicked, as the print button of .NET's dialog does. Mono's preview leaves its own
+    ''' controller on the document after drawing it, so the reset of docPrintPreview_Activated
+    ''' is made again first.
+    ''' </summary>
+    Private Sub monoPrintButton_Click(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs)
+        Dim dialog As PrintPreviewDialog = CType(CType(sender, ToolBar).Parent, PrintPreviewDialog)
+        If Equals(e.Button.Tag, 0) Then
+            docPrintPreview_Activated(dialog, e)
+            dialog.Document.Print()
+        End If
     End Sub
 
 #End Region
