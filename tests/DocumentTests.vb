@@ -54,6 +54,10 @@ Public Class DocumentTests
         Raise(placard.picOne, "OnMouseHover", EventArgs.Empty)
         Assert.True(form.picLarge.Visible)
         Assert.Same(placard.Picture, form.picLarge.Image)
+        Dim leftClicks As Integer
+        AddHandler placard.PictureLeftClick, Sub(sender, e) leftClicks += 1
+        Raise(placard.picOne, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        Assert.Equal(1, leftClicks)
         Dim label As Label = form.pnlPlacards1.Controls.OfType(Of Label).First
         Raise(label, "OnMouseHover", EventArgs.Empty)
         Assert.True(form.lblTextLarge.Visible)

@@ -51,6 +51,11 @@ Public Class GuidePageTests
         Assert.Equal("GUIDE 153", form.UcGuidePageTitle1.Title)
         Assert.Equal("Agent X (sample nerve agent) (when used as a weapon)", form.UcTIH1.rtbMaterial.Text)
         Assert.True(form.UcGuidePageTitle1.pbWeapon.Visible)
+
+        ' A weapon that also reacts with water shows both icons side by side.
+        form.UcGuidePageTitle1.DangerousGood = New libERG.clsDangerousGood With {.Name = "Agent X", .GuideNumber = "153", .TIH = True, .Weapon = True, .Water = True}
+        Assert.False(form.UcGuidePageTitle1.pbWater.Bounds.IntersectsWith(form.UcGuidePageTitle1.pbWeapon.Bounds))
+        Assert.False(form.UcGuidePageTitle1.pbWater.Bounds.IntersectsWith(form.UcGuidePageTitle1.pbTIH.Bounds))
         CloseMainWindow(form)
     End Sub
 
@@ -72,6 +77,16 @@ Public Class GuidePageTests
         Assert.Equal("GUIDE 124", form.UcGuidePageTitle1.Title)
         Assert.Equal("Toxigas B", form.UcTIH1.rtbMaterial.Text)
         CloseMainWindow(form)
+    End Sub
+
+    <Fact>
+    Public Sub MessageBoxAnswersWithTheResultsItWasGiven()
+        For Each accept As Boolean In {True, False}
+            Dim box As New frmMessageBox("Spilled in water?", "Water", "Yes", DialogResult.Yes, "No", DialogResult.No)
+            Dim result As DialogResult
+            Answering({accept}, Sub() result = box.ShowDialog())
+            Assert.Equal(If(accept, DialogResult.Yes, DialogResult.No), result)
+        Next
     End Sub
 
     <Fact>

@@ -59,6 +59,8 @@ Public Class LibraryTests
         Assert.True(data.CheckName("toxigaz"))
         Assert.True(data.CheckName("d'O'Hara"))
         Assert.False(data.CheckName("Toxigas"))
+        Assert.False(data.CheckName("["))
+        Assert.False(data.CheckName("%"))
         Assert.True(data.checkGuide("111"))
         Assert.True(data.checkGuide("172"))
         Assert.False(data.checkGuide("173"))
@@ -184,6 +186,8 @@ Public Class LibraryTests
         Assert.StartsWith("-15011:", Assert.ThrowsAny(Of Exception)(Function() New clsMaterial(ERGData, "DEU")).Message)
         Assert.StartsWith("-17011:", Assert.ThrowsAny(Of Exception)(Function() New clsTIH(ERGData, "")).Message)
         Assert.StartsWith("-19011:", Assert.ThrowsAny(Of Exception)(Function() New clsFootnote(ERGData, "fra")).Message)
+        Assert.StartsWith("-14011:", Assert.ThrowsAny(Of Exception)(Function() New clsHistory(ERGData, "spa")).Message)
+        Assert.StartsWith("-11010:", Assert.ThrowsAny(Of Exception)(Function() New clsWELVITIAData(connection, "eng")).Message)
         ERGData.Close()
 
         ' A data file that does not exist.

@@ -41,9 +41,9 @@ Friend Module MainWindow
     End Sub
 
     ''' <summary>
-    ''' Closes the main window and disposes the forms it leaves open, such as the hidden splash,
-    ''' whose finalizers would otherwise fail under Mono when the tests end. A new start does the
-    ''' same for a window that a failed test left open.
+    ''' Closes the main window and disposes the forms it leaves open, whose finalizers would
+    ''' otherwise fail under Mono when the tests end. A new start does the same for a window that a
+    ''' failed test left open.
     ''' </summary>
     Sub CloseMainWindow(ByVal form As frmMain)
         form.Close()

@@ -51,7 +51,7 @@ Public Class SearchTests
                     Application.DoEvents()
                 Loop
             End Sub)
-        Assert.Equal({"Aucun résultat pour zzzz.Vérifiez vos critères."}, texts)
+        Assert.Equal({"Aucun résultat pour zzzz. Vérifiez vos critères."}, texts)
         CloseMainWindow(form)
     End Sub
 
@@ -120,6 +120,13 @@ Public Class SearchTests
         form.btnClearSearch.PerformClick()
         Assert.Equal(8, form.dgvBlue.RowCount)
         Assert.Equal("", form.txtSearchCriteria.Text)
+
+        ' A name with an apostrophe.
+        form.cmbSearchField.SelectedIndex = 0
+        form.txtCriteria.Text = "O'H"
+        Assert.Empty(Answering({True}, Sub() form.btnAdd.PerformClick()))
+        Assert.Equal({"O'Hara's reagent"}, Column(form.dgvBlue, "dangerous_good_name_txt"))
+        form.btnClearSearch.PerformClick()
 
         form.btnCloseSearch.PerformClick()
         Assert.False(form.pnlSearch.Visible)

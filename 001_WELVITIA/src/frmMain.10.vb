@@ -239,6 +239,8 @@ Partial Public Class frmMain
                     ' Paste the image into the print text box; Mono's clipboard holds no images, so it
                     ' is handed over directly.
                     rtbPrint.Paste(aBitmap)
+                    targetGraphics.Dispose()
+                    bitMapGraphics.Dispose()
                     targetGraphics = Nothing
                     aBitmap = Nothing
                     bitMapGraphics = Nothing
@@ -272,6 +274,8 @@ Partial Public Class frmMain
                     ' Set the data of the Clipboard to the Bitmap object
                     Clipboard.SetDataObject(aBitmap, False)
                     rtbPrint.Paste(aBitmap)
+                    targetGraphics.Dispose()
+                    bitMapGraphics.Dispose()
                     targetGraphics = Nothing
                     aBitmap = Nothing
                     bitMapGraphics = Nothing
@@ -457,8 +461,8 @@ Partial Public Class frmMain
                 marked = "[OR]"
                 blank = "[AND]"
                 msgCaption = "Advance Search Error"
-                ' SearchCriteria is escaped by EscapeSQL for the data checks below, while
-                ' DisplayCriteria keeps the raw text for the summary and messages.
+                ' SearchCriteria is escaped by EscapeSQL for the grid's filter, while DisplayCriteria
+                ' keeps the raw text for CheckName, which escapes it itself, and the messages.
                 newSearch.SearchCriteria = txtCriteria.Text
                 newSearch.DisplayCriteria = txtCriteria.Text
                 Select Case cmbSearchField.Text.ToLower
@@ -469,7 +473,7 @@ Partial Public Class frmMain
                             criteriaValid = False
                         Else
                             newSearch.SearchCriteria = EscapeSQL(newSearch.SearchCriteria)
-                            If Not WELVITIAData.CheckName(newSearch.SearchCriteria) Then
+                            If Not WELVITIAData.CheckName(newSearch.DisplayCriteria) Then
                                 criteriaValid = False
                                 txtMsg = "No results for " & newSearch.DisplayCriteria & " in ""Name of Material"" field. Verify your criteria."
                             End If
@@ -509,7 +513,7 @@ Partial Public Class frmMain
                             criteriaValid = False
                         Else
                             newSearch.SearchCriteria = EscapeSQL(newSearch.SearchCriteria)
-                            If Not WELVITIAData.CheckName(newSearch.SearchCriteria) Then
+                            If Not WELVITIAData.CheckName(newSearch.DisplayCriteria) Then
                                 criteriaValid = False
                                 txtMsg = "Aucun résultat pour " & newSearch.DisplayCriteria & " dans le champ ""Nom de la matière"". Vérifiez vos critères."
                             End If
@@ -547,7 +551,7 @@ Partial Public Class frmMain
                             criteriaValid = False
                         Else
                             newSearch.SearchCriteria = EscapeSQL(newSearch.SearchCriteria)
-                            If Not WELVITIAData.CheckName(newSearch.SearchCriteria) Then
+                            If Not WELVITIAData.CheckName(newSearch.DisplayCriteria) Then
                                 criteriaValid = False
                                 txtMsg = newSearch.DisplayCriteria & " no ha producido resultados en el campo ""Nombre del Material"". Verifique sus criterios."
                             End If
@@ -741,7 +745,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' The label's Tag is a command. Fixed keys switch tabs, press placard buttons or reorder the
-    ''' search tab, and "noaction" does nothing. Any other Tag ending in ".rtf" is a file path
+    ''' search tab, enabling advanced search on the tabs that have it, and "noaction" does nothing. Any other Tag ending in ".rtf" is a file path
     ''' loaded into txtxtDocument.
     ''' </summary>
     Private Sub lblFloat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFloat.Click
@@ -759,14 +763,18 @@ Partial Public Class frmMain
                     TabControl1.SelectedTab = tabPlacards
                     btnRail.PerformClick()
                 Case "yellow"
+                    tsbtnAdvSearch.Enabled = True
                     TabControl1.SelectedTab = tabSearch
                     ChangeOrder("yellow")
                 Case "blue"
+                    tsbtnAdvSearch.Enabled = True
                     TabControl1.SelectedTab = tabSearch
                     ChangeOrder("blue")
                 Case "water"
+                    tsbtnAdvSearch.Enabled = True
                     TabControl1.SelectedTab = tabWater
                 Case "tiipad"
+                    tsbtnAdvSearch.Enabled = True
                     TabControl1.SelectedTab = tabTIH
 
                 Case "guide"

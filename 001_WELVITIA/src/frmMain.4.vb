@@ -85,9 +85,9 @@ Partial Public Class frmMain
             WELVITIAData = New clsWELVITIAData(My.Settings.SQLCEDataStr, selectedLanguage)
         Catch ex As Exception
 
-            ' A connection failure only shows a message with code -20010 and the exception text,
-            ' in the active language; the method then carries on with the steps below. A language
-            ' code other than ENG, FRA or SPA shows no message at all.
+            ' A connection failure shows a message with code -20010 and the exception text, in
+            ' the active language, and closes the window, since none of the steps below can run
+            ' without data. A language code other than ENG, FRA or SPA shows no message at all.
             Select Case selectedLanguage
                 Case "ENG"
                     MessageBox.Show("-20010: An error occured while connecting to the database, " & ex.Message)
@@ -96,6 +96,10 @@ Partial Public Class frmMain
                 Case "SPA"
                     MessageBox.Show("-20010: Se ha producido un error cuando se establece la conexión a la base de datos, " & ex.Message)
             End Select
+            ' The splash is closed too, as Mono fails to finalize a form left open at the exit.
+            If splashpage Then tmpWelcome.Close()
+            Me.Close()
+            Exit Sub
         End Try
 
         ' Applies only when a material was carried over from a session in another language. Its
@@ -1302,8 +1306,8 @@ Partial Public Class frmMain
             dvChemical = New DataView(WELVITIAData.GetDataSet.Tables("chemical"))
         Catch ex As Exception
 
-            ' A failure in this block only shows code -20011 with the exception text in the active
-            ' language; the method then continues to the sort and binding steps below.
+            ' A failure in this block shows code -20011 with the exception text in the active
+            ' language and closes the window, as the sort and binding steps below need the views.
             Select Case selectedLanguage
                 Case "ENG"
                     MessageBox.Show("-20011: An error occured while loading the tables, " & ex.Message)
@@ -1312,6 +1316,10 @@ Partial Public Class frmMain
                 Case "SPA"
                     MessageBox.Show("-20011: Se ha producido un error al cargar los cuadros, " & ex.Message)
             End Select
+            ' The splash is closed too, as Mono fails to finalize a form left open at the exit.
+            If splashpage Then tmpWelcome.Close()
+            Me.Close()
+            Exit Sub
         End Try
 
         ' The data views are created; the default sort and the grid binding follow.
@@ -1460,11 +1468,12 @@ Partial Public Class frmMain
         ToolStripStatusLabel2.Visible = False
 
         ' This ends the splash sequence started at the top: the main form becomes visible and only
-        ' then is the welcome form hidden and released, so there is no moment with neither window
+        ' then is the welcome form hidden and closed, so there is no moment with neither window
         ' on screen.
         If splashpage Then
             Me.Visible = True
             tmpWelcome.Hide()
+            tmpWelcome.Close()
             tmpWelcome = Nothing
         End If
     End Sub

@@ -273,6 +273,7 @@ Partial Public Class frmMain
                 ' A new dialog is built for each warning. ShowDialog blocks until it is dismissed
                 ' and its result is ignored, so the flow always continues to the water question.
                 PolymerMessage.ShowDialog()
+                PolymerMessage.Dispose()
             End If
 
             ' The water question is asked only for water-reactive rows. Spilled is True only when
@@ -590,6 +591,7 @@ Partial Public Class frmMain
                 WELVITIAMessage = New frmMessageBox(lsMessageText, lsMessageCaption, lsAcceptText, System.Windows.Forms.DialogResult.OK, "", System.Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
                 ' Blocks until the warning is dismissed; the returned result is not used.
                 WELVITIAMessage.ShowDialog()
+                WELVITIAMessage.Dispose()
             End If
 
             'Write to the most recently used (history) drop down
@@ -662,11 +664,11 @@ Partial Public Class frmMain
             ' An empty value skips the drawing loop, leaving only the painted background.
             If mystr <> "" Then
                 ' Tag positions are taken before the tags are stripped, then compared with the
-                ' one-based loop counter over the stripped text. For "ab<b>cd</b>e", "</b>" is at
-                ' 7, so b2 is 5 and the fifth character of "abcde" returns to the normal font.
-                ' With no tags, b1 is -1 and b2 is -3, which never match, so everything stays
-                ' normal.
-                b1 = mystr.IndexOf("<b>")
+                ' one-based loop counter over the stripped text. For "ab<b>cd</b>e", "<b>" is at
+                ' 2, so b1 is 3 and the third character of "abcde" starts the bold font; "</b>" is
+                ' at 7, so b2 is 5 and the fifth character returns to the normal font. With no
+                ' tags, b1 is 0 and b2 is -3, which never match, so everything stays normal.
+                b1 = mystr.IndexOf("<b>") + 1
                 b2 = mystr.IndexOf("</b>") - 2 'this is a compensation for the embedded <b> tags
                 mystr = mystr.Replace("<b>", "")
                 mystr = mystr.Replace("</b>", "")
@@ -688,6 +690,7 @@ Partial Public Class frmMain
                     End If
                 Next
             End If
+            f3.Dispose()
         Else
             'Paint default background
             e.PaintBackground(e.ClipBounds, True)

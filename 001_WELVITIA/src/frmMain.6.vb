@@ -161,6 +161,7 @@ Partial Public Class frmMain
                         End Select
                         WELVITIAMessages = New frmMessageBox(hazmatMessage, hazmatCaption, hazmatButtonText, Windows.Forms.DialogResult.OK, "", Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
                         WELVITIAMessages.ShowDialog()
+                        WELVITIAMessages.Dispose()
                         WELVITIAMessages = Nothing
                     End If
 
@@ -456,6 +457,7 @@ Partial Public Class frmMain
                 ' the same dialog layout.
                 WELVITIAMessages = New frmMessageBox(hazmatMessage, hazmatCaption, hazmatButtonText, Windows.Forms.DialogResult.OK, "", Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
                 WELVITIAMessages.ShowDialog()
+                WELVITIAMessages.Dispose()
             End If
 
             Call WriteHistory(dG) 'Adds selected DG to history

@@ -121,6 +121,7 @@ Partial Public Class frmMain
                 ' TIH data below is loaded either way.
                 If TabControl1.SelectedTab.Tag = "guidepage" Then
                     frmMessageBox1.ShowDialog()
+                    frmMessageBox1.Dispose()
                 End If
 
                 ' Every produced gas gets its own TIH distances, so the TIH panel can show any gas
@@ -188,6 +189,7 @@ Partial Public Class frmMain
             If Not guideSentence.Category.Equals(lastCategory) Then
                 lastWasBullet = True
                 lastCategory = guideSentence.Category.ToString()
+                lastGroupText = ""
                 footnoteText = footnoteText & "\pard\tx1125\tx3675\tx10275\cf1\highlight2\f0\fs24\tab\tab\b " & guideSentence.Category.ToString() & "\b0\tab\par" & vbCrLf
             End If
 
@@ -207,8 +209,8 @@ Partial Public Class frmMain
             End If
 
             ' Group headings are written only when the text changes, and "-1" means none.
-            ' lastGroupText is never reset on a new category, so the same group text under the
-            ' next category is not written again.
+            ' lastGroupText is reset on a new category, so the same group text under the next
+            ' category is written again.
             If Not guideSentence.GroupText.Equals("-1") And Not guideSentence.GroupText.Equals(lastGroupText) Then
                 lastGroupText = guideSentence.GroupText
                 footnoteText = footnoteText & "\cf2\fs20\highlight4\b " & guideSentence.GroupText.ToString() & "\b0\par" & vbCrLf
@@ -482,9 +484,11 @@ Partial Public Class frmMain
         SetUnits()
     End Sub
     Private Sub MetricToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MetricToolStripMenuItem.Click
+        tsbtnUnits.Tag = "METRIC"
         SetUnits()
     End Sub
     Private Sub ImperialToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ImperialToolStripMenuItem.Click
+        tsbtnUnits.Tag = "IMPERIAL"
         SetUnits()
     End Sub
 
@@ -499,8 +503,8 @@ Partial Public Class frmMain
     End Sub
     ''' <summary>
     ''' tsbtnUnits.Tag holds the unit the button switches to. "IMPERIAL" sets appUnits to imperial
-    ''' and flips the tag to "METRIC"; any other tag sets metric and flips it back. The button and
-    ''' both menu items all call this, so each one toggles rather than forcing its own unit.
+    ''' and flips the tag to "METRIC"; any other tag sets metric and flips it back. The button
+    ''' toggles; each menu item first sets the tag to its own unit, so it sets that unit.
     ''' </summary>
     Private Sub SetUnits()
 
@@ -684,21 +688,21 @@ Partial Public Class frmMain
         lblTextLarge.Text = ""
 
         Dim ctrl As Control
-        For Each ctrl In pnlPlacards1.Controls
-            ctrl = Nothing
+        For Each ctrl In New ArrayList(pnlPlacards1.Controls)
+            ctrl.Dispose()
         Next
-        For Each ctrl In pnlPlacards2.Controls
-            ctrl = Nothing
+        For Each ctrl In New ArrayList(pnlPlacards2.Controls)
+            ctrl.Dispose()
         Next
-        For Each ctrl In pnlRail.Controls
-            ctrl = Nothing
+        For Each ctrl In New ArrayList(pnlRail.Controls)
+            ctrl.Dispose()
         Next
-        For Each ctrl In pnlRoad.Controls
-            ctrl = Nothing
+        For Each ctrl In New ArrayList(pnlRoad.Controls)
+            ctrl.Dispose()
         Next
         ctrl = Nothing
-        ' Clearing the four panels removes the placard, rail and road controls built for the old
-        ' language.
+        ' The placard, rail and road controls built for the old language are disposed above, which
+        ' also takes them off the four panels.
         pnlPlacards1.Controls.Clear()
         pnlPlacards2.Controls.Clear()
         pnlRail.Controls.Clear()

@@ -64,11 +64,12 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' SuppressKeyPress keeps Enter and the left Control key from reaching the search box as input.
+    ''' SuppressKeyPress keeps Enter and the Control key from reaching the search box as input; the
+    ''' key code of either Control key is ControlKey.
     ''' </summary>
     Private Sub tstxtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tstxtSearch.KeyDown
         Select Case e.KeyCode
-            Case Keys.LControlKey
+            Case Keys.ControlKey
                 e.SuppressKeyPress = True
             Case Keys.Enter
                 e.SuppressKeyPress = True

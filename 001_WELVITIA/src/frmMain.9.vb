@@ -345,18 +345,18 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Shows a modal frmMessageBox with a single accept button. Messages over 30 characters are
-    ''' reflowed: every vbCrLf is removed, the ":^" marker becomes a colon and a blank line, and
-    ''' each English, French or Spanish boolean operator gets a space before it and a line break
-    ''' after. Example: "No TIH results:^" &amp; vbCrLf &amp; vbCrLf &amp; "acid [OR] base" (34
-    ''' characters) becomes "No TIH results:", a blank line, "acid  [OR]" and then " base". Shorter
-    ''' messages keep their breaks untouched.
+    ''' reflowed: every vbCrLf becomes a space, the ":^" marker with the two spaces after it becomes
+    ''' a colon and a blank line, and each English, French or Spanish boolean operator gets a space
+    ''' before it and a line break after. Example: "No TIH results:^" &amp; vbCrLf &amp; vbCrLf
+    ''' &amp; "acid [OR] base" (34 characters) becomes "No TIH results:", a blank line,
+    ''' "acid  [OR]" and then " base". Shorter messages keep their breaks untouched.
     ''' </summary>
     Private Sub ShowPopUp(ByVal popMessage As String, ByVal popCaption As String, ByVal popAccept As String, Optional ByVal popScroll As Boolean = False)
         Dim popHeight As Integer = 150
 
         If popMessage.Length > 30 Then
-            popMessage = popMessage.Replace(vbCrLf, "")
-            popMessage = popMessage.Replace(":^", ":" & vbCrLf & vbCrLf)
+            popMessage = popMessage.Replace(vbCrLf, " ")
+            popMessage = popMessage.Replace(":^  ", ":" & vbCrLf & vbCrLf)
             popMessage = popMessage.Replace("[OR]", " [OR]" & vbCrLf)
             popMessage = popMessage.Replace("[AND]", " [AND]" & vbCrLf)
             popMessage = popMessage.Replace("[OU]", " [OU]" & vbCrLf)
@@ -377,6 +377,7 @@ Partial Public Class frmMain
         Dim MessageForm As New frmMessageBox(popMessage, popCaption, popAccept, Windows.Forms.DialogResult.OK, "", Windows.Forms.DialogResult.Cancel, 300, popHeight, True, selectedLanguage, popScroll)
 
         MessageForm.ShowDialog()
+        MessageForm.Dispose()
         MessageForm = Nothing
     End Sub
     ''' <summary>
@@ -764,7 +765,8 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Handles a click on a table-of-contents label whose Tag names the target. Fixed keywords
     ''' switch to a tab, and placards, road and rail also show their panel. "yellow" and "blue" open
-    ''' the search tab and reorder it through ChangeOrder, while "noaction" does nothing.
+    ''' the search tab and reorder it through ChangeOrder, while "noaction" does nothing. The search,
+    ''' water and TIIPAD tabs get the advanced-search button enabled, as their toolbar buttons do.
     ''' </summary>
     Private Sub TOCEntry_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim lblOrg As Label = sender
@@ -787,17 +789,21 @@ Partial Public Class frmMain
                     btnRail.PerformClick()
 
                 Case "yellow"
+                    tsbtnAdvSearch.Enabled = True
                     Me.TabControl1.SelectedTab = Me.tabSearch
                     ChangeOrder("yellow")
 
                 Case "blue"
+                    tsbtnAdvSearch.Enabled = True
                     Me.TabControl1.SelectedTab = Me.tabSearch
                     ChangeOrder("blue")
 
                 Case "water"
+                    tsbtnAdvSearch.Enabled = True
                     Me.TabControl1.SelectedTab = Me.tabWater
 
                 Case "tiipad"
+                    tsbtnAdvSearch.Enabled = True
                     Me.TabControl1.SelectedTab = Me.tabTIH
 
                 Case "guide"
@@ -841,7 +847,7 @@ Partial Public Class frmMain
     Private Sub TOCEntry_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim lblOrg As Label = sender
 
-        lblFloat.Font = New Font("Microsoft Sans Serif", 10.0!, FontStyle.Regular, GraphicsUnit.Point)
+        If lblFloat.Font.Size <> 10.0! Then lblFloat.Font = New Font("Microsoft Sans Serif", 10.0!, FontStyle.Regular, GraphicsUnit.Point)
         lblFloat.Text = Trim(lblOrg.Text)
         lblFloat.Tag = lblOrg.Tag
         lblFloat.ForeColor = lblOrg.ForeColor

@@ -52,6 +52,7 @@ Partial Class frmMessageBox
         'btnAccept
         '
         Me.btnAccept.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btnAccept.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnAccept.Location = New System.Drawing.Point(8, 64)
         Me.btnAccept.Name = "btnAccept"
         Me.btnAccept.Size = New System.Drawing.Size(75, 23)
@@ -61,6 +62,7 @@ Partial Class frmMessageBox
         'btnCancel
         '
         Me.btnCancel.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.Location = New System.Drawing.Point(112, 64)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(75, 23)

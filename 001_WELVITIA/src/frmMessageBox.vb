@@ -248,15 +248,15 @@ Public Class frmMessageBox
     Private Sub btnAccept_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAccept.Click
 
         ' Closing ends ShowDialog, which returns the value set here to the caller.
-        Me.DialogResult = DialogResult.OK
+        Me.DialogResult = mbAcceptValue
         Me.Close()
 
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
-        ' Closing ends ShowDialog, which returns Cancel to the caller.
-        Me.DialogResult = DialogResult.Cancel
+        ' Closing ends ShowDialog, which returns the cancel value to the caller.
+        Me.DialogResult = mbCancelValue
         Me.Close()
 
     End Sub

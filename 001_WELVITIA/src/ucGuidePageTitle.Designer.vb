@@ -85,7 +85,7 @@ Partial Class ucGuidePageTitle
         'pbWater
         '
         Me.pbWater.BackColor = System.Drawing.Color.White
-        Me.pbWater.Location = New System.Drawing.Point(701, 3)
+        Me.pbWater.Location = New System.Drawing.Point(641, 3)
         Me.pbWater.Name = "pbWater"
         Me.pbWater.Size = New System.Drawing.Size(24, 23)
         Me.pbWater.TabIndex = 5

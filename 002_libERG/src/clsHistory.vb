@@ -87,7 +87,8 @@ Public Class clsHistory
             HistoryRow = Nothing
 
         Else
-            ' An unsupported language is reported as -14011 instead of loading anything.
+            ' An unsupported language is reported as -14011 instead of loading anything; as it
+            ' matches none of the three codes, the message is in English.
             Select Case Language
                 Case "ENG"
                     message = "An error occured while retrieving the history, an invalid language was specified"
@@ -98,6 +99,8 @@ Public Class clsHistory
                 Case "SPA"
                     message = "Se ha producido un error a la hora de buscar la historia, un idioma no válido se especificó"
                     Throw New System.Exception("-14011: " + message)
+                Case Else
+                    Throw New System.Exception("-14011: An error occured while retrieving the history, an invalid language was specified")
             End Select
 
         End If

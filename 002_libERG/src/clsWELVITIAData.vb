@@ -72,6 +72,8 @@ Public Class clsWELVITIAData
                     Throw New Exception("-11010: Une erreur s'est produite lors de l'initialisation d'une WELVITIAData classe, " & ex.Message)
                 Case "SPA"
                     Throw New Exception("-11010: Se ha producido un error mientras se inicializa un WELVITIAData clase, " & ex.Message)
+                Case Else
+                    Throw New Exception("-11010: An error occured while initializing a WELVITIAData class, " & ex.Message)
             End Select
         Finally
         End Try
@@ -117,8 +119,9 @@ Public Class clsWELVITIAData
         Dim tempMaterialTable As DataTable = Me.Material.GetMaterialTable
         Try
             ' Matches any name that contains the text, using LIKE '%text%'. Single quotes are
-            ' doubled so that an apostrophe in the name stays inside the filter literal.
-            Dim result() As DataRow = tempMaterialTable.Select("dangerous_good_name_txt like '%" & Replace(MaterialName, "'", "''") & "%'")
+            ' doubled so that an apostrophe in the name stays inside the filter literal, and
+            ' [, ], * and % are put in brackets so that they match themselves.
+            Dim result() As DataRow = tempMaterialTable.Select("dangerous_good_name_txt like '%" & Text.RegularExpressions.Regex.Replace(Replace(MaterialName, "'", "''"), "[\[\]*%]", "[$0]") & "%'")
 
             If result.Length > 0 Then
                 Return True

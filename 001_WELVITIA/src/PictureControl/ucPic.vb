@@ -78,9 +78,11 @@ Public Class ucPic
     End Sub
 
     Private Sub picOne_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picOne.MouseDown
-        ' Only the right button raises an event here, and it fires on press rather than release;
-        ' other buttons are ignored.
+        ' The left and right buttons raise their events on press rather than release; other
+        ' buttons are ignored.
         Select Case e.Button
+            Case Windows.Forms.MouseButtons.Left
+                RaiseEvent PictureLeftClick(Me, e)
             Case Windows.Forms.MouseButtons.Right
                 RaiseEvent PictureRightClick(Me, e)
         End Select
