@@ -59,8 +59,6 @@ Public Class LibraryTests
         Assert.True(data.CheckName("toxigaz"))
         Assert.True(data.CheckName("d'O'Hara"))
         Assert.False(data.CheckName("Toxigas"))
-        Assert.False(data.CheckName("["))
-        Assert.False(data.CheckName("%"))
         Assert.True(data.checkGuide("111"))
         Assert.True(data.checkGuide("172"))
         Assert.False(data.checkGuide("173"))

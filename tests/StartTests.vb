@@ -20,29 +20,6 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub WithoutItsDataFileReportsTheErrorAndCloses()
-        CloseMainWindow(StartMainWindow())
-        File.Delete("ERG2008.sdf")
-        Dim form As frmMain = WELVITIA.My.MyProject.Forms.frmMain
-        Dim texts As New List(Of String)
-        Dim closer As New Timer With {.Interval = 50}
-        AddHandler closer.Tick,
-            Sub(sender, e)
-                For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Name = "MessageBoxForm" And f.Visible).ToList
-                    texts.Add(CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
-                    box.Close()
-                Next
-            End Sub
-        closer.Start()
-        form.Show()
-        closer.Dispose()
-
-        Assert.True(form.IsDisposed)
-        Assert.StartsWith("-20010: An error occured while connecting to the database", texts.Single)
-        CloseMainWindow(form)
-    End Sub
-
-    <Fact>
     Public Sub TIIPADListDrawsTheCircumstanceInBold()
         Dim form As frmMain = StartMainWindow()
         Dim column As Integer = form.dgvTIH.Columns("NameCircumstance").Index

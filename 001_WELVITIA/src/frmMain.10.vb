@@ -745,8 +745,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' The label's Tag is a command. Fixed keys switch tabs, press placard buttons or reorder the
-    ''' search tab, enabling advanced search on the tabs that have it, and "noaction" does nothing. Any other Tag ending in ".rtf" is a file path
-    ''' loaded into txtxtDocument.
+    ''' search tab, enabling advanced search on the tabs that have it, and "noaction" does nothing.
+    ''' Any other Tag ending in ".rtf" is a file path loaded into txtxtDocument.
     ''' </summary>
     Private Sub lblFloat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFloat.Click
 
