@@ -13,10 +13,9 @@ Public Class clsChemical
             Me.ChemicalDataTable = materialView.ToTable()
             Me.ChemicalDataTable.TableName = "chemical"
         Catch ex As Exception
-            Dim temp_language As String = language
             ' The -10010 prefix is the same in every language and only the wording after it
             ' changes; the underlying error message is appended at the end.
-            Select Case temp_language
+            Select Case language
                 Case "ENG"
                     Throw New Exception("-10010: An error occured while retrieving the chemical weapons table, " & ex.Message)
                 Case "FRA"

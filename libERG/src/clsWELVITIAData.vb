@@ -9,7 +9,7 @@ Public Class clsWELVITIAData
     ''' closes it.
     ''' </summary>
     Private ERGData As libTDGData.clsTDGData
-    Private tempGuidePage As clsGuidePageData
+    Private GuidePageData As clsGuidePageData
     Private Orange As clsOrange
     Private TIH As clsTIH
     Private Material As clsMaterial
@@ -56,7 +56,7 @@ Public Class clsWELVITIAData
             Me.WELVITIADataSet.Tables.Add(Footnote.GetFootnoteTable)
 
             'Instanciate the guide pages
-            Me.tempGuidePage = New clsGuidePageData(WELVITIADataSet.Tables.Item("orange"), selectedLanguage)
+            Me.GuidePageData = New clsGuidePageData(WELVITIADataSet.Tables.Item("orange"), selectedLanguage)
 
             'Instanciate the Guide Array Property
             For aGuide As Integer = 111 To 172
@@ -83,7 +83,7 @@ Public Class clsWELVITIAData
     ''' longer be used, because later calls would reach fields set to Nothing.
     ''' </summary>
     Public Sub Clear()
-        tempGuidePage = Nothing
+        GuidePageData = Nothing
         selectedLanguage = Nothing
         Orange = Nothing
         TIH = Nothing
@@ -147,16 +147,15 @@ Public Class clsWELVITIAData
     Public Function GetGuidePage(ByVal GuideNumber As String) As clsGuidePage
         ' Hands off to the page builder made over the "orange" table, using the language chosen at
         ' construction.
-        Return tempGuidePage.GetGuidePage(GuideNumber, selectedLanguage)
+        Return GuidePageData.GetGuidePage(GuideNumber, selectedLanguage)
     End Function
     ''' <summary>
     ''' Selects one "tih" row by material ID and circumstance code, then copies its six metric and
     ''' six imperial distances into a clsTIHInfo.
     ''' </summary>
     Public Function GetTIHInfo(ByVal dangerousGood As clsDangerousGood) As clsTIHInfo
-        Dim returnInfo As clsTIHInfo
+        Dim returnInfo As New clsTIHInfo
         Dim tihDataRow As DataRow
-        Dim materialInfo As New clsDangerousGood
         Try
             ' The checks run in order and each later match replaces the row, so Weapon (code 3)
             ' takes precedence over Spilled (code 1), which takes precedence over Water (code 2)
@@ -177,9 +176,7 @@ Public Class clsWELVITIAData
             If dangerousGood.Weapon Then
                 tihDataRow = Me.WELVITIADataSet.Tables("tih").Select("dangerous_good_id=" & dangerousGood.DangerID & " and circumstance_type_cd=3")(0)
             End If
-            ' The values are written into a temporary material's TIHInfo, and only that TIHInfo
-            ' object is returned.
-            With materialInfo.TIHInfo
+            With returnInfo
                 .Circumstance = tihDataRow.Item("circumstance_type_txt").ToString
                 .SmallIsolateM = tihDataRow.Item("simetric").ToString
                 .SmallDayProtectM = tihDataRow.Item("spdmetric").ToString
@@ -194,7 +191,6 @@ Public Class clsWELVITIAData
                 .LargeDayProtectI = tihDataRow.Item("lpdimperial").ToString
                 .LargeNightProtectI = tihDataRow.Item("lpnimperial").ToString
             End With
-            returnInfo = materialInfo.TIHInfo
         Catch ex As Exception
             Select Case Me.selectedLanguage
                 Case "ENG"
@@ -205,7 +201,6 @@ Public Class clsWELVITIAData
                     Throw New Exception("-11030: Se ha producido un error a la hora de buscar información TIH, " & ex.Message)
             End Select
         End Try
-        materialInfo = Nothing
         tihDataRow = Nothing
         Return returnInfo
     End Function
