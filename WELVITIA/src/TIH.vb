@@ -80,7 +80,7 @@ Public Class TIH
 
     Public Event ShowIZone()
     Public Event ShowZone()
-    Public Event ProductSelected(ByVal m_waterGas As clsDangerousGood)
+    Public Event ProductSelected(ByVal waterGas As clsDangerousGood)
     Public Event ParentSelected()
 
 
@@ -280,14 +280,14 @@ Public Class TIH
                 ' The language setting picks two things: the phrase that marks the default
                 ' circumstance, which is not shown in brackets, and the suffix added to imperial
                 ' isolation distances.
-                Dim m_lang As String = My.Settings.language
+                Dim lang As String = My.Settings.language
 
-                Dim m_circText As String
-                Dim m_measText As String = ""
-                Select Case m_lang
-                    Case "ENG" : m_circText = "at all times" : m_measText = " ft"
-                    Case "FRA" : m_circText = "en tout temps"
-                    Case "SPA" : m_circText = "Spanish - at all times" : m_measText = " pies"
+                Dim circText As String
+                Dim measText As String = ""
+                Select Case lang
+                    Case "ENG" : circText = "at all times" : measText = " ft"
+                    Case "FRA" : circText = "en tout temps"
+                    Case "SPA" : circText = "Spanish - at all times" : measText = " pies"
                 End Select
 
                 ' Any string other than these two leaves the ID, name and distance boxes empty,
@@ -308,7 +308,7 @@ Public Class TIH
                         ' appended in bold brackets. Given name N and circumstance C, the box
                         ' reads "N (C)". A circumstance equal to the default phrase gives just
                         ' "N".
-                        If m_dangerGood.TIHInfo.Circumstance <> m_circText Then
+                        If m_dangerGood.TIHInfo.Circumstance <> circText Then
                             Me.rtbMaterial.SelectionBullet = False
                             Me.rtbMaterial.SelectionFont = New Font(Me.rtbMaterial.Font, FontStyle.Bold)
                             Me.rtbMaterial.SelectionColor = Color.Black
@@ -320,10 +320,10 @@ Public Class TIH
                         ' Only the two isolation distances get the unit suffix. With English, a
                         ' SmallIsolateI of "100" shows as "100 ft", while the protect distances
                         ' show their raw strings.
-                        txtSmallIsolate.Text = m_dangerGood.TIHInfo.SmallIsolateI & m_measText 'justifies question if name format convention is kept
+                        txtSmallIsolate.Text = m_dangerGood.TIHInfo.SmallIsolateI & measText 'justifies question if name format convention is kept
                         txtSmallProtectDay.Text = m_dangerGood.TIHInfo.SmallDayProtectI
                         txtSmallProtectNight.Text = m_dangerGood.TIHInfo.SmallNightProtectI
-                        txtLargeIsolate.Text = m_dangerGood.TIHInfo.LargeIsolateI & m_measText
+                        txtLargeIsolate.Text = m_dangerGood.TIHInfo.LargeIsolateI & measText
                         txtLargeProtectDay.Text = m_dangerGood.TIHInfo.LargeDayProtectI
                         txtLargeProtectNight.Text = m_dangerGood.TIHInfo.LargeNightProtectI
 
@@ -336,7 +336,7 @@ Public Class TIH
                         Me.rtbMaterial.SelectionBackColor = Color.White
                         Me.rtbMaterial.SelectionAlignment = HorizontalAlignment.Left
                         Me.rtbMaterial.AppendText(m_dangerGood.Name)
-                        If m_dangerGood.TIHInfo.Circumstance <> m_circText Then
+                        If m_dangerGood.TIHInfo.Circumstance <> circText Then
                             Me.rtbMaterial.SelectionBullet = False
                             Me.rtbMaterial.SelectionFont = New Font(Me.rtbMaterial.Font, FontStyle.Bold)
                             Me.rtbMaterial.SelectionColor = Color.Black
@@ -353,7 +353,7 @@ Public Class TIH
                         txtLargeProtectNight.Text = m_dangerGood.TIHInfo.LargeNightProtectM
                         ' For French, the four protect distances switch to a decimal comma, so
                         ' "0.5" becomes "0,5". The isolation distances are left as stored.
-                        If m_lang = "FRA" Then
+                        If lang = "FRA" Then
                             txtSmallProtectDay.Text = Me.txtSmallProtectDay.Text.Replace(".", ",")
                             txtSmallProtectNight.Text = Me.txtSmallProtectNight.Text.Replace(".", ",")
                             txtLargeProtectDay.Text = Me.txtLargeProtectDay.Text.Replace(".", ",")
@@ -424,17 +424,17 @@ Public Class TIH
     ''' value row starts at y 114, so a height of 113 cuts the control off just above it. A height
     ''' of 157 matches the designer size and leaves room for the 40-pixel material box.
     ''' </summary>
-    Private Sub DataVisible(ByVal m_dataVisible As Boolean)
+    Private Sub DataVisible(ByVal dataShown As Boolean)
 
-        txtID.Visible = m_dataVisible
-        txtLargeIsolate.Visible = m_dataVisible
-        txtLargeProtectDay.Visible = m_dataVisible
-        txtLargeProtectNight.Visible = m_dataVisible
-        txtSmallIsolate.Visible = m_dataVisible
-        txtSmallProtectDay.Visible = m_dataVisible
-        txtSmallProtectNight.Visible = m_dataVisible
+        txtID.Visible = dataShown
+        txtLargeIsolate.Visible = dataShown
+        txtLargeProtectDay.Visible = dataShown
+        txtLargeProtectNight.Visible = dataShown
+        txtSmallIsolate.Visible = dataShown
+        txtSmallProtectDay.Visible = dataShown
+        txtSmallProtectNight.Visible = dataShown
 
-        If m_dataVisible Then
+        If dataShown Then
             Me.Height = 157
         Else
             Me.Height = 113

@@ -43,63 +43,63 @@ Partial Public Class frmMain
         Dim addSpace As Boolean = False
         ' These two fonts are shared by every label created here and are the same faces
         ' TOCEntry_MouseLeave recreates.
-        Dim objFont As New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
+        Dim entryFont As New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
         Dim titleFont As New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point)
         Dim curEntry As clsTOCEntry
-        Dim lblTOC As Label
+        Dim tocLabel As Label
         For Each curEntry In TOCArray
-            lblTOC = New Label
+            tocLabel = New Label
 
             ' 16 is the entry height and titles override it with 18; the height read at placement
             ' time is the step from the previous label's Top.
-            lblTOC.Height = 16
+            tocLabel.Height = 16
 
             ' Indented entries are shifted by four leading spaces in the text instead of a Left
             ' offset, so every label keeps Left at 0.
             If curEntry.Indent Then
-                lblTOC.Text = "    " & curEntry.DisplayText
+                tocLabel.Text = "    " & curEntry.DisplayText
             Else
-                lblTOC.Text = curEntry.DisplayText
+                tocLabel.Text = curEntry.DisplayText
             End If
 
-            lblTOC.AutoSize = True
+            tocLabel.AutoSize = True
             ' The entry's EntryEvent travels on the label's Tag, the only per-entry data the
             ' shared handlers below can reach through sender.
-            lblTOC.Tag = curEntry.EntryEvent
+            tocLabel.Tag = curEntry.EntryEvent
 
             ' Only ordinary entries get hover, leave and click handlers; titles are headings with
             ' no handlers.
             If Not curEntry.Title Then
-                lblTOC.Font = objFont
-                lblTOC.ForeColor = curEntry.Colour
-                AddHandler lblTOC.MouseHover, AddressOf TOCEntry_MouseHover
-                AddHandler lblTOC.MouseLeave, AddressOf TOCEntry_MouseLeave
-                AddHandler lblTOC.Click, AddressOf TOCEntry_Click
+                tocLabel.Font = entryFont
+                tocLabel.ForeColor = curEntry.Colour
+                AddHandler tocLabel.MouseHover, AddressOf TOCEntry_MouseHover
+                AddHandler tocLabel.MouseLeave, AddressOf TOCEntry_MouseLeave
+                AddHandler tocLabel.Click, AddressOf TOCEntry_Click
             Else
                 ' addSpace is raised and consumed within the same title's pass at the check below,
                 ' so every title except one placed at position 0 gets 4 extra pixels above it.
                 addSpace = True
-                lblTOC.Height = 18
-                lblTOC.Font = titleFont
-                lblTOC.ForeColor = curEntry.Colour
+                tocLabel.Height = 18
+                tocLabel.Font = titleFont
+                tocLabel.ForeColor = curEntry.Colour
             End If
 
             ' Worked example: previous label Top 100; a title of height 18 lands at 100 + 18 + 4 =
             ' 122, an entry of height 16 lands at 116. The step uses the current label's height,
             ' not the previous one's.
             If intCounter <> 0 Then
-                If lblTOC.Height = 18 And addSpace Then
-                    lblTOC.Top = pnlTOC.Controls(intCounter - 1).Top + lblTOC.Height + 4
+                If tocLabel.Height = 18 And addSpace Then
+                    tocLabel.Top = pnlTOC.Controls(intCounter - 1).Top + tocLabel.Height + 4
                     addSpace = False
                 Else
-                    lblTOC.Top = pnlTOC.Controls(intCounter - 1).Top + lblTOC.Height
+                    tocLabel.Top = pnlTOC.Controls(intCounter - 1).Top + tocLabel.Height
                 End If
             Else
                 ' The first label always sits at 0 and gets no extra title gap, even if it is a
                 ' title.
-                lblTOC.Top = 0
+                tocLabel.Top = 0
             End If
-            pnlTOC.Controls.Add(lblTOC)
+            pnlTOC.Controls.Add(tocLabel)
             intCounter += 1
         Next
         ' These assignments only drop the local references; the fonts must stay undisposed because
@@ -107,9 +107,9 @@ Partial Public Class frmMain
         intCounter = Nothing
         addSpace = Nothing
         curEntry = Nothing
-        lblTOC = Nothing
+        tocLabel = Nothing
         titleFont = Nothing
-        objFont = Nothing
+        entryFont = Nothing
     End Sub
 #End Region
 
@@ -121,22 +121,22 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub UcTIH1_ParentSelected() Handles UcTIH1.ParentSelected
 
-        Dim m_waterGas As clsDangerousGood = CType(WaterStack.Pop, clsDangerousGood)
+        Dim waterGas As clsDangerousGood = CType(WaterStack.Pop, clsDangerousGood)
         UcTIH1.ShowParent = False
-        createGuidePage(m_waterGas)
-        m_waterGas = Nothing
+        createGuidePage(waterGas)
+        waterGas = Nothing
 
     End Sub
 
     ''' <summary>
-    ''' Pushes the product UcTIH1 currently shows before displaying the selected one (the m_waterGas
+    ''' Pushes the product UcTIH1 currently shows before displaying the selected one (the waterGas
     ''' argument), so the parent link can later return to it.
     ''' </summary>
-    Private Sub UcTIH1_ProductSelected(ByVal m_waterGas As libERG.clsDangerousGood) Handles UcTIH1.ProductSelected
+    Private Sub UcTIH1_ProductSelected(ByVal waterGas As libERG.clsDangerousGood) Handles UcTIH1.ProductSelected
 
         WaterStack.Push(UcTIH1.DangerousGood)
         UcTIH1.ShowParent = True
-        createGuidePage(m_waterGas)
+        createGuidePage(waterGas)
 
     End Sub
 
@@ -190,11 +190,9 @@ Partial Public Class frmMain
 #Region "Printing"
 
     ''' <summary>
-    ''' Chooses the print job by the selected tab's Tag. Any other tab does nothing apart from the
-    ''' dialog-result reset after the Select.
+    ''' Chooses the print job by the selected tab's Tag. Any other tab does nothing.
     ''' </summary>
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
-        Dim dlgResult As DialogResult
         Select Case TabControl1.SelectedTab.Tag
             Case "guidepage"
                 ' Rebuilds rtbPrint from the guide page each time, so earlier pasted snapshots
@@ -282,13 +280,13 @@ Partial Public Class frmMain
                     destDC = Nothing
                     srcDC = Nothing
                 End If
-                dlgResult = ppreviewGuide.ShowDialog
+                ppreviewGuide.ShowDialog()
             ' Prints the TX Text Control document through pdocWhite with a clsPrintController
             ' parented to this form, then shows the preview.
             Case "white"
-                Dim testController As New clsPrintController
+                Dim documentController As New clsPrintController
                 setPrintLanguage(ppreviewWhite)
-                testController.SetParent(Me)
+                documentController.SetParent(Me)
                 ' The document and pdocWhite get the same margin numbers. On the PrintDocument
                 ' these are hundredths of an inch: 0.4 inch left and right, 0.5 inch top and
                 ' bottom.
@@ -296,7 +294,7 @@ Partial Public Class frmMain
                 txtxtDocument.PageMargins.Right = 40
                 txtxtDocument.PageMargins.Top = 50
                 txtxtDocument.PageMargins.Bottom = 50
-                pdocWhite.PrintController = testController
+                pdocWhite.PrintController = documentController
                 pdocWhite.DefaultPageSettings.Margins.Left = 40
                 pdocWhite.DefaultPageSettings.Margins.Right = 40
                 pdocWhite.DefaultPageSettings.Margins.Top = 50
@@ -307,9 +305,8 @@ Partial Public Class frmMain
                 pdocWhite.PrintController = New Printing.StandardPrintController
                 ppreviewWhite.Document = pdocWhite
                 ppreviewWhite.ShowDialog()
-                testController = Nothing
+                documentController = Nothing
         End Select
-        dlgResult = DialogResult.None
     End Sub
 
     ''' <summary>
@@ -324,7 +321,7 @@ Partial Public Class frmMain
     ''' Resets the offset at the start of every print run. Without this, printing after a preview
     ''' would start where the preview ended and produce no text.
     ''' </summary>
-    Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles pdocGuide.BeginPrint
+    Private Sub pdocGuide_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles pdocGuide.BeginPrint
         checkPrint = 0
     End Sub
 
@@ -454,12 +451,12 @@ Partial Public Class frmMain
         Dim criteriaValid As Boolean = True
         Dim txtMsg As String = ""
         Dim msgCaption As String = ""
-        Dim marked As String = ""
-        Dim blank As String = ""
+        Dim orMarker As String = ""
+        Dim andMarker As String = ""
         Select Case selectedLanguage
             Case "ENG"
-                marked = "[OR]"
-                blank = "[AND]"
+                orMarker = "[OR]"
+                andMarker = "[AND]"
                 msgCaption = "Advance Search Error"
                 ' SearchCriteria is escaped by EscapeSQL for the grid's filter, while DisplayCriteria
                 ' keeps the raw text for CheckName, which escapes it itself, and the messages.
@@ -502,8 +499,8 @@ Partial Public Class frmMain
                         End If
                 End Select
             Case "FRA"
-                marked = "[OU]"
-                blank = "[ET]"
+                orMarker = "[OU]"
+                andMarker = "[ET]"
                 msgCaption = "Erreur dans la recherche avancée"
                 newSearch.SearchCriteria = txtCriteria.Text
                 newSearch.DisplayCriteria = txtCriteria.Text
@@ -540,8 +537,8 @@ Partial Public Class frmMain
                         End If
                 End Select
             Case "SPA"
-                marked = "[O]"
-                blank = "[Y]"
+                orMarker = "[O]"
+                andMarker = "[Y]"
                 msgCaption = "Error en la búsqueda avanzada"
                 newSearch.SearchCriteria = txtCriteria.Text
                 newSearch.DisplayCriteria = txtCriteria.Text
@@ -601,7 +598,7 @@ Partial Public Class frmMain
                 txtSearchCriteria.Text &= newSearch.SearchField & " = " & vbNewLine
                 txtSearchCriteria.Text &= newSearch.DisplayCriteria & vbNewLine
             Else
-                txtSearchCriteria.Text &= IIf(newSearch.SearchOperation = "or", marked, blank) & vbNewLine
+                txtSearchCriteria.Text &= IIf(newSearch.SearchOperation = "or", orMarker, andMarker) & vbNewLine
                 txtSearchCriteria.Text &= newSearch.SearchField & " = " & vbNewLine
                 txtSearchCriteria.Text &= newSearch.DisplayCriteria & vbNewLine
             End If
@@ -681,44 +678,44 @@ Partial Public Class frmMain
     ''' unchanged.
     ''' </summary>
     Private Sub ShowStatusCaption()
-        Dim result As String = ""
-        Dim extraTxt1 As String = ""
-        Dim msgTxt1 As String = ""
+        Dim resultSuffix As String = ""
+        Dim placardsHint As String = ""
+        Dim historyHint As String = ""
         Select Case selectedLanguage
             Case "ENG"
-                result = " result(s)"
-                extraTxt1 = "Mouse over image to enlarge, double-click to go to Guide page"
-                msgTxt1 = "Right click to delete"
+                resultSuffix = " result(s)"
+                placardsHint = "Mouse over image to enlarge, double-click to go to Guide page"
+                historyHint = "Right click to delete"
             Case "FRA"
-                result = " résultat(s)"
-                extraTxt1 = "Pointer la souris sur l'image pour l'agrandir, double cliquer pour accéder à la page Guide."
-                msgTxt1 = "Cliquer à droite pour supprimer"
+                resultSuffix = " résultat(s)"
+                placardsHint = "Pointer la souris sur l'image pour l'agrandir, double cliquer pour accéder à la page Guide."
+                historyHint = "Cliquer à droite pour supprimer"
             Case "SPA"
-                result = " resultado(s)"
-                extraTxt1 = "Para agrandar coloque el mouse sobre la imagen, y presione dos veces para la página de la Guía."
-                msgTxt1 = "Botón derecho para eliminar"
+                resultSuffix = " resultado(s)"
+                placardsHint = "Para agrandar coloque el mouse sobre la imagen, y presione dos veces para la página de la Guía."
+                historyHint = "Botón derecho para eliminar"
         End Select
         Select Case TabControl1.SelectedTab.Tag
             Case "search"
-                ToolStripStatusLabel1.Text = dgvBlue.Rows.Count & result
+                ToolStripStatusLabel1.Text = dgvBlue.Rows.Count & resultSuffix
             Case "tih"
-                ToolStripStatusLabel1.Text = dgvTIH.Rows.Count & result
+                ToolStripStatusLabel1.Text = dgvTIH.Rows.Count & resultSuffix
             Case "water"
-                ToolStripStatusLabel1.Text = dgvWater.Rows.Count & result
+                ToolStripStatusLabel1.Text = dgvWater.Rows.Count & resultSuffix
             Case "chemical"
-                ToolStripStatusLabel1.Text = dgvChemical.Rows.Count & result
+                ToolStripStatusLabel1.Text = dgvChemical.Rows.Count & resultSuffix
             Case "placards"
-                ToolStripStatusLabel1.Text = extraTxt1
+                ToolStripStatusLabel1.Text = placardsHint
             Case "guidepage"
-                ToolStripStatusLabel1.Text = lstGuidePages.Items.Count & result
+                ToolStripStatusLabel1.Text = lstGuidePages.Items.Count & resultSuffix
             Case "white"
                 ToolStripStatusLabel1.Text = ""
             Case "history"
-                ToolStripStatusLabel1.Text = msgTxt1
+                ToolStripStatusLabel1.Text = historyHint
         End Select
-        result = Nothing
-        extraTxt1 = Nothing
-        msgTxt1 = Nothing
+        resultSuffix = Nothing
+        placardsHint = Nothing
+        historyHint = Nothing
     End Sub
 
 

@@ -19,15 +19,14 @@ Partial Public Class frmMain
         Dim guideSentence As libERG.clsGuideSentence
         Dim counter As Integer
 
-        Dim guidePage As New libERG.clsGuidePage
         Dim newGuidePage As New libERG.clsGuidePage
         Dim popupTitle As String = ""
         Dim popupText As String
         Dim displayMaterial As libERG.clsDangerousGood
         Dim gasList As String
-        Dim frmMessageBox1 As frmMessageBox
+        Dim gasMessage As frmMessageBox
 
-        switchLanguage.dangerousgood = dangerousGood
+        switchLanguage.DangerousGood = dangerousGood
 
         UcGuidePageTitle1.DangerousGood = dangerousGood
         rtbGuidePage.Enabled = False
@@ -76,7 +75,7 @@ Partial Public Class frmMain
                 ' material as its Gas list.
                 Dim key As String = GenWaterKey(newGuidePage.Material.UN, newGuidePage.Material.GuideNumber, newGuidePage.Material.Name)
                 newGuidePage.Material.Gas = CType(WELVITIAData.GasArray(key), libERG.clsDangerousGood).Gas
-                ' Only the three language codes fill popupTitle, popupText and frmMessageBox1;
+                ' Only the three language codes fill popupTitle, popupText and gasMessage;
                 ' each branch builds the same message in its own language with one gas name per
                 ' line.
                 Select Case selectedLanguage
@@ -91,7 +90,7 @@ Partial Public Class frmMain
                         popupText = popupText & vbCrLf & vbCrLf & gasList & vbCrLf
                         popupText = popupText & "Pertinent information can be displayed for each gas by selecting it from the list at the top left of the green header."
 
-                        frmMessageBox1 = New frmMessageBox(popupText, popupTitle, "OK", DialogResult.OK, "", DialogResult.Cancel, 250, 270, True, "ENG", False)
+                        gasMessage = New frmMessageBox(popupText, popupTitle, "OK", DialogResult.OK, "", DialogResult.Cancel, 250, 270, True, "ENG", False)
                     Case "FRA"
                         popupTitle = "Gaz produit(s)"
                         popupText = "ATTENTION: Toxique par inhalation!" & vbCrLf & vbCrLf
@@ -102,7 +101,7 @@ Partial Public Class frmMain
                         Next
                         popupText = popupText & vbCrLf & vbCrLf & gasList & vbCrLf
                         popupText = popupText & "Les informations particulières pour chacun des gaz peuvent être visualisées en les sélectionnant à partir de la liste située au haut de la page, à gauche de l'entête verte."
-                        frmMessageBox1 = New frmMessageBox(popupText, popupTitle, "OK", DialogResult.OK, "", DialogResult.Cancel, 250, 270, True, "ENG", False)
+                        gasMessage = New frmMessageBox(popupText, popupTitle, "OK", DialogResult.OK, "", DialogResult.Cancel, 250, 270, True, "ENG", False)
 
                     Case "SPA"
                         popupTitle = "Gas(es) producido(s)"
@@ -114,14 +113,14 @@ Partial Public Class frmMain
                         Next
                         popupText = popupText & vbCrLf & vbCrLf & gasList & vbCrLf
                         popupText = popupText & "Se puede mostrar más información acerca del gas producido, seleccionándolo de la lista en el superior izquierdo de color verde."
-                        frmMessageBox1 = New frmMessageBox(popupText, popupTitle, "OK", DialogResult.OK, "", DialogResult.Cancel, 250, 270, True, "ENG", False)
+                        gasMessage = New frmMessageBox(popupText, popupTitle, "OK", DialogResult.OK, "", DialogResult.Cancel, 250, 270, True, "ENG", False)
                 End Select
 
                 ' The warning only pops up while the guide page tab is selected, but the gases'
                 ' TIH data below is loaded either way.
                 If TabControl1.SelectedTab.Tag = "guidepage" Then
-                    frmMessageBox1.ShowDialog()
-                    frmMessageBox1.Dispose()
+                    gasMessage.ShowDialog()
+                    gasMessage.Dispose()
                 End If
 
                 ' Every produced gas gets its own TIH distances, so the TIH panel can show any gas
@@ -310,7 +309,6 @@ Partial Public Class frmMain
 
         footnoteText = Nothing
         guideSentence = Nothing
-        guidePage = Nothing
         newGuidePage = Nothing
         lastCategory = Nothing
         lastSubCategory = Nothing
@@ -366,30 +364,30 @@ Partial Public Class frmMain
     Private Sub LoadGuidePageList()
         Dim newGuideNumber As libERG.clsGuidePageNumber
         Dim i As Integer = 0
-        Dim language As String = ""
+        Dim guidePrefix As String = ""
 
         lstGuidePages.Tag = "noaction"
         lstGuidePages.Items.Clear()
 
         Select Case selectedLanguage
             Case "ENG"
-                language = "Guide "
+                guidePrefix = "Guide "
             Case "FRA"
-                language = "Guide "
+                guidePrefix = "Guide "
             Case "SPA"
-                language = "Guia "
+                guidePrefix = "Guia "
         End Select
         ''write the guide numbers and titles to the data browser
         For i = 111 To 172
             newGuideNumber = New libERG.clsGuidePageNumber
-            newGuideNumber.GuideTitle = language & i.ToString
+            newGuideNumber.GuideTitle = guidePrefix & i.ToString
             newGuideNumber.GuideNumber = i
             lstGuidePages.Items.Add(newGuideNumber)
             newGuideNumber = Nothing
         Next
         i = Nothing
         newGuideNumber = Nothing
-        language = Nothing
+        guidePrefix = Nothing
     End Sub
     ''' <summary>
     ''' The first focus on the list clears the "noaction" tag left by LoadGuidePageList or
@@ -454,31 +452,30 @@ Partial Public Class frmMain
     Private Sub LoadPages(ByVal worker As System.ComponentModel.BackgroundWorker, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Dim i As Integer = 0
         Dim progress As Integer = 0
-        Dim cascada As Integer = 0
+        Dim guidesLoaded As Integer = 0
 
         For i = 111 To 172
             If (worker.CancellationPending) Then
                 e.Cancel = True
                 Exit For
             Else
-                cascada += 1
+                guidesLoaded += 1
                 ' Progress is reported only at guides 120, 130 and so on up to 170. For example,
-                ' at 120 cascada is 10, 10 / 61 * 100 = 16.39 is stored as 16, and at 170 it is
+                ' at 120 guidesLoaded is 10, 10 / 61 * 100 = 16.39 is stored as 16, and at 170 it is
                 ' 98, so 100 is never reported.
                 If i Mod 10 = 0 Then
-                    Dim currentProgress As Integer = (cascada / (172 - 111)) * 100
+                    Dim currentProgress As Integer = (guidesLoaded / (172 - 111)) * 100
                     If currentProgress > progress Then
                         worker.ReportProgress(currentProgress)
                         progress = currentProgress
                     End If
                 End If
-                guidePages(i - 111) = New libERG.clsGuidePage
                 guidePages(i - 111) = WELVITIAData.GetGuidePage(i)
             End If
         Next
         i = Nothing
         progress = Nothing
-        cascada = Nothing
+        guidesLoaded = Nothing
     End Sub
     Private Sub tsbtnUnits_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbtnUnits.Click
         SetUnits()
@@ -629,7 +626,7 @@ Partial Public Class frmMain
     ''' message is written in the old language before selectedLanguage changes.
     ''' </summary>
     Private Sub SetLanguage(ByVal language As String)
-        Dim menuItem As String
+        Dim languageName As String
         TabControl1.Visible = False
         ToolStrip1.Visible = False
         MenuStrip1.Visible = False
@@ -711,37 +708,37 @@ Partial Public Class frmMain
         Select Case selectedLanguage
             Case "ENG"
 
-                menuItem = ""
+                languageName = ""
                 Select Case language
                     Case "FRA"
-                        menuItem = "French"
+                        languageName = "French"
                     Case "SPA"
-                        menuItem = "Spanish"
+                        languageName = "Spanish"
                 End Select
                 ' The status text names the target language in the current language; a language
                 ' code not listed leaves the name empty.
-                ToolStripStatusLabel2.Text = "Restarting in " & menuItem
-                menuItem = Nothing
+                ToolStripStatusLabel2.Text = "Restarting in " & languageName
+                languageName = Nothing
             Case "FRA"
-                menuItem = ""
+                languageName = ""
                 Select Case language
                     Case "ENG"
-                        menuItem = "anglais"
+                        languageName = "anglais"
                     Case "SPA"
-                        menuItem = "espagnol"
+                        languageName = "espagnol"
                 End Select
-                ToolStripStatusLabel2.Text = "Redémarrage en " & menuItem
-                menuItem = Nothing
+                ToolStripStatusLabel2.Text = "Redémarrage en " & languageName
+                languageName = Nothing
             Case "SPA"
-                menuItem = ""
+                languageName = ""
                 Select Case language
                     Case "ENG"
-                        menuItem = "Inglés"
+                        languageName = "Inglés"
                     Case "FRA"
-                        menuItem = "Francés"
+                        languageName = "Francés"
                 End Select
-                ToolStripStatusLabel2.Text = "Reiniciar en " & menuItem
-                menuItem = Nothing
+                ToolStripStatusLabel2.Text = "Reiniciar en " & languageName
+                languageName = Nothing
         End Select
 
         selectedLanguage = language

@@ -67,7 +67,7 @@ Partial Public Class frmMain
         Dim PictureColumn As clsStatusColumn
         Dim PictureColumn2 As clsStatusColumn
         Dim PictureColumn3 As clsStatusColumn
-        Dim PictureColumnWidth As Integer
+        Dim PictureColumnPadding As Integer
         Dim tocEntry As clsTOCEntry
 
         PictureColumn = New clsStatusColumn
@@ -76,7 +76,7 @@ Partial Public Class frmMain
 
         ' This is the padding on each side of a column image. Each image column width is image
         ' width + 2 × 6 + 1, so a 16-pixel icon gives a 16 + 12 + 1 = 29-pixel column.
-        PictureColumnWidth = 6
+        PictureColumnPadding = 6
 
         Try
             ' Opens the data layer with the connection string from application settings and the
@@ -106,11 +106,11 @@ Partial Public Class frmMain
         ' name is fetched again in the new language and its Language is updated, so the outer test
         ' is False the next time it is checked. An empty DangerID skips the lookup and leaves the
         ' old name and language in place.
-        If switchLanguage.dangerousgood.Language <> selectedLanguage Then
-            If Not switchLanguage.dangerousgood.DangerID = "" Then
+        If switchLanguage.DangerousGood.Language <> selectedLanguage Then
+            If Not switchLanguage.DangerousGood.DangerID = "" Then
                 'ok same language update the info
-                switchLanguage.dangerousgood.Name = WELVITIAData.GetName(switchLanguage.dangerousgood)
-                switchLanguage.dangerousgood.Language = selectedLanguage
+                switchLanguage.DangerousGood.Name = WELVITIAData.GetName(switchLanguage.DangerousGood)
+                switchLanguage.DangerousGood.Language = selectedLanguage
             End If
         End If
 
@@ -260,7 +260,7 @@ Partial Public Class frmMain
                 ' The width is measured from the image in ImageList1 whose key is tih.gif. That
                 ' key must exist, or the indexer returns Nothing and reading Width throws. The
                 ' same holds for water.gif and chemical.gif below.
-                PictureColumn.Width = ImageList1.Images("tih.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn.Width = ImageList1.Images("tih.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn.Description = "Toxic Inhalation Hazard"
                 PictureColumn.ToolTipText = "Toxic Inhalation Hazard"
@@ -274,14 +274,14 @@ Partial Public Class frmMain
                 PictureColumn.DataPropertyName = "tih"
 
                 PictureColumn2.Name = "Water_Image"
-                PictureColumn2.Width = ImageList1.Images("water.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn2.Width = ImageList1.Images("water.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn2.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn2.Description = "Water Reactive Material"
                 PictureColumn2.ToolTipText = "Water Reactive Material"
                 PictureColumn2.DataPropertyName = "water"
 
                 PictureColumn3.Name = "Chemical_Image"
-                PictureColumn3.Width = ImageList1.Images("chemical.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn3.Width = ImageList1.Images("chemical.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn3.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn3.Description = "Chemical Warfare Agent"
                 PictureColumn3.ToolTipText = "Chemical Warfare Agent"
@@ -624,7 +624,7 @@ Partial Public Class frmMain
                 PictureColumn.Name = "TIH_Image"
                 ' Same width rule as in English: image width + 2 × 6 + 1 pixels, taken from the
                 ' same ImageList1 keys.
-                PictureColumn.Width = ImageList1.Images("tih.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn.Width = ImageList1.Images("tih.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn.Description = "Toxique par inhalation"
                 PictureColumn.ToolTipText = "Toxique par inhalation"
@@ -632,14 +632,14 @@ Partial Public Class frmMain
                 PictureColumn.DataPropertyName = "tih"
 
                 PictureColumn2.Name = "Water_Image"
-                PictureColumn2.Width = ImageList1.Images("water.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn2.Width = ImageList1.Images("water.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn2.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn2.Description = "Matières réagissant à l'eau"
                 PictureColumn2.ToolTipText = "Matières réagissant à l'eau"
                 PictureColumn2.DataPropertyName = "water"
 
                 PictureColumn3.Name = "Chemical_Image"
-                PictureColumn3.Width = ImageList1.Images("chemical.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn3.Width = ImageList1.Images("chemical.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn3.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn3.Description = "Agent de guerre chimique"
                 PictureColumn3.ToolTipText = "Agent de guerre chimique"
@@ -989,7 +989,7 @@ Partial Public Class frmMain
                 lblTOC.Text = "Tabla de Contenidos"
 
                 PictureColumn.Name = "TIH_Image"
-                PictureColumn.Width = ImageList1.Images("tih.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn.Width = ImageList1.Images("tih.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn.Description = "Riesgo de inhalación tóxica"
                 PictureColumn.ToolTipText = "Riesgo de inhalación tóxica"
@@ -997,14 +997,14 @@ Partial Public Class frmMain
                 PictureColumn.DataPropertyName = "tih"
 
                 PictureColumn2.Name = "Water_Image"
-                PictureColumn2.Width = ImageList1.Images("water.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn2.Width = ImageList1.Images("water.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn2.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn2.Description = "Materiales reactivos con el agua"
                 PictureColumn2.ToolTipText = "Materiales reactivos con el agua"
                 PictureColumn2.DataPropertyName = "water"
 
                 PictureColumn3.Name = "Chemical_Image"
-                PictureColumn3.Width = ImageList1.Images("chemical.gif").Width + (2 * PictureColumnWidth) + 1
+                PictureColumn3.Width = ImageList1.Images("chemical.gif").Width + (2 * PictureColumnPadding) + 1
                 PictureColumn3.ImageLayout = DataGridViewImageCellLayout.NotSet
                 PictureColumn3.Description = "Armas químicas"
                 PictureColumn3.ToolTipText = "Armas químicas"
@@ -1354,14 +1354,12 @@ Partial Public Class frmMain
         dgvChemical.DataSource = dvChemical
 
         '---add the picture column to the blue table
-        Dim colIndex As Integer
-
         ' The image columns are added after DataSource is set, so they come after the columns
         ' bound from the material view. Each is then filled from the field named in its
-        ' DataPropertyName. colIndex only receives each new column's index.
-        colIndex = dgvBlue.Columns.Add(PictureColumn)
-        colIndex = dgvBlue.Columns.Add(PictureColumn2)
-        colIndex = dgvBlue.Columns.Add(PictureColumn3)
+        ' DataPropertyName.
+        dgvBlue.Columns.Add(PictureColumn)
+        dgvBlue.Columns.Add(PictureColumn2)
+        dgvBlue.Columns.Add(PictureColumn3)
 
         ' Styles are assigned after the columns exist. The name grid uses the light grey selection
         ' style, and the other three grids share the dark sea green style.
@@ -1389,7 +1387,7 @@ Partial Public Class frmMain
 
         ' The list chosen before a language switch is restored. Only the value yellow selects the
         ' ID order; any other value, including an empty one, selects the name order.
-        If CType(switchLanguage, clsSwitchLanguage).SelectedList = "yellow" Then
+        If switchLanguage.SelectedList = "yellow" Then
             ChangeOrder("yellow")
         Else
             ChangeOrder("blue")
@@ -1414,10 +1412,10 @@ Partial Public Class frmMain
         ' And evaluates both sides. A DangerID of "" with an empty guide number draws
         ' blankMaterial. A DangerID of "" with guide number 128 draws the carried-over material,
         ' so a switch made while viewing a guide with no selected material keeps that guide.
-        If switchLanguage.dangerousgood.DangerID = "" And switchLanguage.dangerousgood.guidenumber = "" Then
+        If switchLanguage.DangerousGood.DangerID = "" And switchLanguage.DangerousGood.GuideNumber = "" Then
             createGuidePage(blankMaterial)
         Else
-            createGuidePage(switchLanguage.dangerousgood)
+            createGuidePage(switchLanguage.DangerousGood)
         End If
         ' Images, placard text and the table of contents are loaded after the first guide page.
         ' LoadTOC comes last of the three, once TOCArray has been filled by the language branch.
@@ -1444,7 +1442,7 @@ Partial Public Class frmMain
         tocEntry = Nothing
         ' Assigning Nothing to an Integer sets it to 0. The column widths computed earlier are not
         ' affected.
-        PictureColumnWidth = Nothing
+        PictureColumnPadding = Nothing
 
         ' The main controls are revealed only if the tab control is still hidden. The progress
         ' call with 0 comes after they are visible.

@@ -529,9 +529,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Follows the same flow as the blue-list double-click, with two differences. The water case
-    ''' comes from the row's circumstance code instead of a question. The polymerization box is held
-    ''' in a local variable that shadows the shared WELVITIAMessage field, so the shared dialog is
-    ''' never touched here.
+    ''' comes from the row's circumstance code instead of a question, so the shared WELVITIAMessage
+    ''' dialog is never touched here.
     ''' </summary>
     Private Sub dgvTIH_CellMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dgvTIH.CellMouseDoubleClick
         'create a new object of type clsDangerousGood
@@ -539,7 +538,7 @@ Partial Public Class frmMain
         Dim lsMessageText As String
         Dim lsMessageCaption As String
         Dim lsAcceptText As String
-        Dim WELVITIAMessage As frmMessageBox
+        Dim PolymerMessage As frmMessageBox
         lsMessageText = ""
         lsMessageCaption = ""
         lsAcceptText = ""
@@ -588,10 +587,10 @@ Partial Public Class frmMain
                         lsAcceptText = "OK"
                 End Select
                 'create new message box, show it, and wait for value to be returned
-                WELVITIAMessage = New frmMessageBox(lsMessageText, lsMessageCaption, lsAcceptText, System.Windows.Forms.DialogResult.OK, "", System.Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
+                PolymerMessage = New frmMessageBox(lsMessageText, lsMessageCaption, lsAcceptText, System.Windows.Forms.DialogResult.OK, "", System.Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
                 ' Blocks until the warning is dismissed; the returned result is not used.
-                WELVITIAMessage.ShowDialog()
-                WELVITIAMessage.Dispose()
+                PolymerMessage.ShowDialog()
+                PolymerMessage.Dispose()
             End If
 
             'Write to the most recently used (history) drop down
@@ -620,7 +619,7 @@ Partial Public Class frmMain
         'free the memory
         currentDG = Nothing
         lsMessageText = Nothing
-        WELVITIAMessage = Nothing
+        PolymerMessage = Nothing
         lsMessageCaption = Nothing
         lsAcceptText = Nothing
     End Sub
@@ -639,58 +638,58 @@ Partial Public Class frmMain
     ''' top.
     ''' </summary>
     Private Sub dgvTIH_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvTIH.CellPainting
-        Dim f1, f2, f3 As Font, mystr As String = "", Value As String = ""
-        Dim i, b1, b2, xa, ya As Integer
-        Dim s1 As SizeF
+        Dim drawFont, normalFont, boldFont As Font, cellText As String = "", character As String = ""
+        Dim i, boldStart, boldEnd, x, y As Integer
+        Dim charSize As SizeF
 
         If Me.dgvTIH.Columns(e.ColumnIndex).Name = "NameCircumstance" Then
             'Paint default background
             e.PaintBackground(e.ClipBounds, True)
 
-            ' f2 is the cell's normal font, f3 a bold copy of it, and f1 the font in use, which
-            ' starts as normal.
-            f2 = Me.dgvTIH.Rows(e.RowIndex).Cells(e.ColumnIndex).InheritedStyle.Font
-            f1 = f2
-            f3 = New Font(f2, FontStyle.Bold)
+            ' The text starts in the cell's normal font.
+            normalFont = Me.dgvTIH.Rows(e.RowIndex).Cells(e.ColumnIndex).InheritedStyle.Font
+            drawFont = normalFont
+            boldFont = New Font(normalFont, FontStyle.Bold)
 
             'Starting point of text in cell
-            xa = e.CellBounds.X
+            x = e.CellBounds.X
             ' Drawing starts at the cell's top-left corner with no padding.
-            ya = e.CellBounds.Y
+            y = e.CellBounds.Y
 
             'value of compound cell separated by special characters for formatting
-            mystr = e.Value.ToString
+            cellText = e.Value.ToString
 
             ' An empty value skips the drawing loop, leaving only the painted background.
-            If mystr <> "" Then
+            If cellText <> "" Then
                 ' Tag positions are taken before the tags are stripped, then compared with the
                 ' one-based loop counter over the stripped text. For "ab<b>cd</b>e", "<b>" is at
-                ' 2, so b1 is 3 and the third character of "abcde" starts the bold font; "</b>" is
-                ' at 7, so b2 is 5 and the fifth character returns to the normal font. With no
-                ' tags, b1 is 0 and b2 is -3, which never match, so everything stays normal.
-                b1 = mystr.IndexOf("<b>") + 1
-                b2 = mystr.IndexOf("</b>") - 2 'this is a compensation for the embedded <b> tags
-                mystr = mystr.Replace("<b>", "")
-                mystr = mystr.Replace("</b>", "")
+                ' 2, so boldStart is 3 and the third character of "abcde" starts the bold font;
+                ' "</b>" is at 7, so boldEnd is 5 and the fifth character returns to the normal
+                ' font. With no tags, boldStart is 0 and boldEnd is -3, which never match, so
+                ' everything stays normal.
+                boldStart = cellText.IndexOf("<b>") + 1
+                boldEnd = cellText.IndexOf("</b>") - 2 'this is a compensation for the embedded <b> tags
+                cellText = cellText.Replace("<b>", "")
+                cellText = cellText.Replace("</b>", "")
 
-                For i = 1 To mystr.Length
-                    Value = Mid(mystr, i, 1) 'character to be displayed
-                    If i = b1 Then f1 = f3 'bold text
-                    If i = b2 Then f1 = f2 'back to original font
+                For i = 1 To cellText.Length
+                    character = Mid(cellText, i, 1) 'character to be displayed
+                    If i = boldStart Then drawFont = boldFont 'bold text
+                    If i = boldEnd Then drawFont = normalFont 'back to original font
 
-                    e.Graphics.DrawString(Value, f1, Brushes.Black, xa, ya)
-                    s1 = TextRenderer.MeasureText(Value, f1)
+                    e.Graphics.DrawString(character, drawFont, Brushes.Black, x, y)
+                    charSize = TextRenderer.MeasureText(character, drawFont)
                     ' Each character moves x by its measured width less 7. Once x reaches the cell
                     ' width plus 30, drawing drops by one character height and returns to the
                     ' cell's left edge.
-                    xa = CInt(xa + s1.Width - 7)
-                    If xa >= e.CellBounds.Width + 30 Then
-                        ya = CInt(ya + s1.Height)
-                        xa = e.CellBounds.X
+                    x = CInt(x + charSize.Width - 7)
+                    If x >= e.CellBounds.Width + 30 Then
+                        y = CInt(y + charSize.Height)
+                        x = e.CellBounds.X
                     End If
                 Next
             End If
-            f3.Dispose()
+            boldFont.Dispose()
         Else
             'Paint default background
             e.PaintBackground(e.ClipBounds, True)
@@ -701,16 +700,16 @@ Partial Public Class frmMain
         ' Because Handled is set, a cell shows only what one of the two branches above drew for
         ' it.
         e.Handled = True
-        f2 = Nothing
-        mystr = Nothing
-        f3 = Nothing
-        f1 = Nothing
-        xa = 0
-        ya = 0
-        s1 = Nothing
-        b1 = 0
-        b2 = 0
-        Value = Nothing
+        normalFont = Nothing
+        cellText = Nothing
+        boldFont = Nothing
+        drawFont = Nothing
+        x = 0
+        y = 0
+        charSize = Nothing
+        boldStart = 0
+        boldEnd = 0
+        character = Nothing
     End Sub
 
     ''' <summary>

@@ -100,7 +100,7 @@ Partial Public Class frmMain
         Dim GuidePage As clsGuidePageNumber
         Dim itemIndex As Integer
         Dim currentGuidePage As DataRow
-        Dim ERGmsg As String = ""
+        Dim guidePrefix As String = ""
         Dim GuideList As New ArrayList
         'Clear the collection of pages
         lstGuidePages.Items.Clear()
@@ -109,11 +109,11 @@ Partial Public Class frmMain
         ' the text the items display. Any language other than these three leaves the prefix empty.
         Select Case selectedLanguage
             Case "ENG"
-                ERGmsg = "Guide "
+                guidePrefix = "Guide "
             Case "FRA"
-                ERGmsg = "Guide "
+                guidePrefix = "Guide "
             Case "SPA"
-                ERGmsg = "Guia "
+                guidePrefix = "Guia "
         End Select
 
         ' "showall" is set by the basic search when the box is empty, and by the blue and yellow
@@ -124,7 +124,7 @@ Partial Public Class frmMain
                 'Populate the guide page list with the value in the datatable
                 GuidePage = New clsGuidePageNumber
 
-                GuidePage.GuideTitle = ERGmsg & currentGuidePage("guide_number_cd").ToString
+                GuidePage.GuideTitle = guidePrefix & currentGuidePage("guide_number_cd").ToString
                 GuidePage.GuideNumber = currentGuidePage("guide_number_cd").ToString
 
                 ' GuideList records the numbers already added, so ten materials that share one
@@ -189,7 +189,7 @@ Partial Public Class frmMain
             ' FindString matches the start of an item's displayed text, ignores case, and returns
             ' -1 when nothing matches; assigning -1 to SelectedIndex leaves nothing selected.
             ' Example: in ENG, guidenumber "128" searches for "Guide 128".
-            itemIndex = lstGuidePages.FindString(ERGmsg & guidenumber)
+            itemIndex = lstGuidePages.FindString(guidePrefix & guidenumber)
 
             lstGuidePages.SelectedIndex = itemIndex
             rtbGuidePage.Enabled = True
@@ -197,7 +197,7 @@ Partial Public Class frmMain
         End If
 
 
-        ERGmsg = Nothing
+        guidePrefix = Nothing
         currentGuidePage = Nothing
         GuideList = Nothing
         GuidePage = Nothing
@@ -281,7 +281,6 @@ Partial Public Class frmMain
         Dim searchText As String
         Dim returnCriteria As String
         Dim icriteriacount As Integer
-        Dim strfilter As String
 
 
         ' The search timer is stopped while the filters change and started again once the guide
@@ -415,11 +414,10 @@ Partial Public Class frmMain
 
                     ' The filter is applied after every criterion, not just the last one, so the
                     ' views pass through each partial filter before ending on the full expression.
-                    strfilter = returnCriteria
-                    dvMaterial.RowFilter = strfilter
-                    dvTIH.RowFilter = strfilter
-                    dvWater.RowFilter = strfilter
-                    dvChemical.RowFilter = strfilter
+                    dvMaterial.RowFilter = returnCriteria
+                    dvTIH.RowFilter = returnCriteria
+                    dvWater.RowFilter = returnCriteria
+                    dvChemical.RowFilter = returnCriteria
 
                     dgvBlue.AutoResizeRows(DataGridViewAutoSizeRowsMode.DisplayedCellsExceptHeaders)
                     dgvTIH.AutoResizeRows(DataGridViewAutoSizeRowsMode.DisplayedCellsExceptHeaders)
@@ -693,7 +691,7 @@ Partial Public Class frmMain
         Dim rowHistory As DataRow
         Dim rootNode As TreeNode = Nothing
         Dim waterkey As String
-        Dim waterem As clsDangerousGood
+        Dim waterMaterial As clsDangerousGood
         Dim gases As Collection
 
         waterkey = ""
@@ -723,15 +721,15 @@ Partial Public Class frmMain
             ERGDangerousGood.UN = rowHistory("material_id").ToString
             ERGDangerousGood.GuideNumber = rowHistory("guide_number_cd").ToString
             ' Only an exact "Y" sets a flag; "y", "N" or an empty value all give False.
-            ERGDangerousGood.Polymerization = CType(IIf(rowHistory("poly") = "Y", True, False), Boolean)
-            ERGDangerousGood.TIH = CType(IIf(rowHistory("toxic") = "Y", True, False), Boolean)
-            ERGDangerousGood.Spilled = CType(IIf(rowHistory("spilled") = "Y", True, False), Boolean)
-            ERGDangerousGood.Water = CType(IIf(rowHistory("water") = "Y", True, False), Boolean)
+            ERGDangerousGood.Polymerization = IIf(rowHistory("poly") = "Y", True, False)
+            ERGDangerousGood.TIH = IIf(rowHistory("toxic") = "Y", True, False)
+            ERGDangerousGood.Spilled = IIf(rowHistory("spilled") = "Y", True, False)
+            ERGDangerousGood.Water = IIf(rowHistory("water") = "Y", True, False)
             ERGDangerousGood.DangerID = rowHistory("dangerous_good_id").ToString
             ' GetName receives the object with UN, guide number, flags and DangerID already filled
             ' in, but before Weapon is set.
             ERGDangerousGood.Name = WELVITIAData.GetName(ERGDangerousGood)
-            ERGDangerousGood.Weapon = CType(IIf(rowHistory("chemical") = "Y", True, False), Boolean)
+            ERGDangerousGood.Weapon = IIf(rowHistory("chemical") = "Y", True, False)
 
             'Create a parent node by the name specified.
             node = rootNode.Nodes.Add(ERGDangerousGood.ToString("history", selectedLanguage))
@@ -751,15 +749,15 @@ Partial Public Class frmMain
                 node.SelectedImageIndex = ImageList1.Images.IndexOfKey("water.gif")
                 'Populate gas list
                 waterkey = GenWaterKey(ERGDangerousGood.UN, ERGDangerousGood.GuideNumber, ERGDangerousGood.Name)
-                waterem = CType(gases.Item(waterkey), clsDangerousGood)
+                waterMaterial = CType(gases.Item(waterkey), clsDangerousGood)
 
                 ' Gas child nodes always get the toxic icon and carry their own clsDangerousGood
                 ' in Tag. The left-click handler opens them like any other history entry.
-                For Each tmpDangerousGood As clsDangerousGood In waterem.Gas
-                    subnode = node.Nodes.Add(tmpDangerousGood.ToString("history", selectedLanguage))
+                For Each gas As clsDangerousGood In waterMaterial.Gas
+                    subnode = node.Nodes.Add(gas.ToString("history", selectedLanguage))
                     subnode.ImageIndex = ImageList1.Images.IndexOfKey("tih.gif")
                     subnode.SelectedImageIndex = ImageList1.Images.IndexOfKey("tih.gif")
-                    subnode.Tag = tmpDangerousGood
+                    subnode.Tag = gas
                 Next
             End If
 
@@ -780,7 +778,7 @@ Partial Public Class frmMain
         rowHistory = Nothing
         ERGHistory = Nothing
         gases = Nothing
-        waterem = Nothing
+        waterMaterial = Nothing
     End Sub
 
 
@@ -817,10 +815,10 @@ Partial Public Class frmMain
     Private Sub trvHistory_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles trvHistory.MouseDown
         Dim node As TreeNode
 
-        Dim sbMsg As String
-        Dim sbMsg2 As String
-        sbMsg = ""
-        sbMsg2 = ""
+        Dim deleteAllText As String
+        Dim deleteText As String
+        deleteAllText = ""
+        deleteText = ""
         node = trvHistory.GetNodeAt(e.X, e.Y)
 
         If Not node Is Nothing Then
@@ -832,25 +830,25 @@ Partial Public Class frmMain
                     ' Any other language leaves the menu text empty.
                     Select Case selectedLanguage
                         Case "ENG"
-                            sbMsg = "Delete All?"
-                            sbMsg2 = "Delete "
+                            deleteAllText = "Delete All?"
+                            deleteText = "Delete "
                         Case "FRA"
-                            sbMsg = "Supprimer tout?"
-                            sbMsg2 = "Supprimer "
+                            deleteAllText = "Supprimer tout?"
+                            deleteText = "Supprimer "
                         Case "SPA"
-                            sbMsg = "¿Eliminar todo?"
-                            sbMsg2 = "¿Eliminar  "
+                            deleteAllText = "¿Eliminar todo?"
+                            deleteText = "¿Eliminar  "
                     End Select
 
                     Select Case node.Level
                         Case 0
-                            cmsHistory.Items("tsmiDelete").Text = sbMsg
+                            cmsHistory.Items("tsmiDelete").Text = deleteAllText
                             cmsHistory.Show(trvHistory, New Point(e.X, e.Y))
                         Case 1
-                            Dim tmpEm As clsDangerousGood = CType(node.Tag, clsDangerousGood)
-                            cmsHistory.Items("tsmiDelete").Text = sbMsg2 & tmpEm.Name.ToString & "?"
+                            Dim historyEntry As clsDangerousGood = CType(node.Tag, clsDangerousGood)
+                            cmsHistory.Items("tsmiDelete").Text = deleteText & historyEntry.Name.ToString & "?"
                             cmsHistory.Show(trvHistory, New Point(e.X, e.Y))
-                            tmpEm = Nothing
+                            historyEntry = Nothing
                     End Select
                 Case MouseButtons.Left
                     If node.Level > 0 Then
@@ -858,23 +856,23 @@ Partial Public Class frmMain
                         'Clear the current water chart stack because we are going back in
                         WaterStack.Clear()
 
-                        Dim tmpEm As clsDangerousGood = CType(node.Tag, clsDangerousGood)
+                        Dim historyEntry As clsDangerousGood = CType(node.Tag, clsDangerousGood)
 
                         'Set the new language
-                        tmpEm.Language = selectedLanguage
+                        historyEntry.Language = selectedLanguage
 
                         TabControl1.SelectedTab = TabControl1.TabPages("tabGuidePage")
-                        Call createGuidePage(tmpEm)
+                        Call createGuidePage(historyEntry)
 
-                        tmpEm = Nothing
+                        historyEntry = Nothing
                     End If
 
 
             End Select
         End If
         node = Nothing
-        sbMsg = Nothing
-        sbMsg2 = Nothing
+        deleteAllText = Nothing
+        deleteText = Nothing
     End Sub
 
     ''' <summary>
@@ -914,18 +912,18 @@ Partial Public Class frmMain
     ''' such as a DTD. A missing file or element ends in a message box, and nothing is saved.
     ''' </summary>
     Private Sub WriteLanguage()
-        Dim newLanguage As XmlDocument
+        Dim settingsDoc As XmlDocument
         Dim node As XmlNode
 
         Try
-            newLanguage = New XmlDocument
-            newLanguage.XmlResolver = Nothing
-            newLanguage.Load("ERG2008.xml")
-            node = newLanguage.DocumentElement.SelectSingleNode("/application/language")
+            settingsDoc = New XmlDocument
+            settingsDoc.XmlResolver = Nothing
+            settingsDoc.Load("ERG2008.xml")
+            node = settingsDoc.DocumentElement.SelectSingleNode("/application/language")
             node.InnerText = selectedLanguage
-            newLanguage.Save("ERG2008.xml")
+            settingsDoc.Save("ERG2008.xml")
 
-            newLanguage = Nothing
+            settingsDoc = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -936,49 +934,47 @@ Partial Public Class frmMain
     ''' from appUnits; a failure likewise shows a message and saves nothing.
     ''' </summary>
     Private Sub WriteUnits()
-        Dim newUnits As XmlDocument
+        Dim settingsDoc As XmlDocument
         Dim node As XmlNode
 
         Try
-            newUnits = New XmlDocument
-            newUnits.XmlResolver = Nothing
-            newUnits.Load("ERG2008.xml")
-            node = newUnits.DocumentElement.SelectSingleNode("/application/unit")
+            settingsDoc = New XmlDocument
+            settingsDoc.XmlResolver = Nothing
+            settingsDoc.Load("ERG2008.xml")
+            node = settingsDoc.DocumentElement.SelectSingleNode("/application/unit")
             node.InnerText = appUnits
-            newUnits.Save("ERG2008.xml")
+            settingsDoc.Save("ERG2008.xml")
 
-            newUnits = Nothing
+            settingsDoc = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Loads settings from ERG2008.xml: the language (only when m_lang is True), the splash page,
-    ''' the print menu and the units. All elements are located first and then read in that order. If
-    ''' one is missing, the exception stops the method there and later settings keep their previous
-    ''' values. The error is shown, not raised.
+    ''' Loads settings from ERG2008.xml: the language (only when readLanguage is True), the splash
+    ''' page, the print menu and the units. All elements are located first and then read in that
+    ''' order. If one is missing, the exception stops the method there and later settings keep their
+    ''' previous values. The error is shown, not raised.
     ''' </summary>
-    Private Sub ReadXML(Optional ByVal m_lang As Boolean = False)
-        Dim langDoc As XmlDocument
+    Private Sub ReadXML(Optional ByVal readLanguage As Boolean = False)
+        Dim settingsDoc As XmlDocument
         Dim langNode As XmlNode
-        Dim toolbarNode As XmlNode
         Dim splashNode As XmlNode
         Dim printNode As XmlNode
         Dim unitNode As XmlNode
 
         Try
-            langDoc = New XmlDocument
-            langDoc.XmlResolver = Nothing
-            langDoc.Load("ERG2008.xml")
-            langNode = langDoc.DocumentElement.SelectSingleNode("/application/language")
-            splashNode = langDoc.DocumentElement.SelectSingleNode("/application/splash")
-            printNode = langDoc.DocumentElement.SelectSingleNode("/application/print")
-            toolbarNode = langDoc.DocumentElement.SelectSingleNode("/application/toolbar")
-            unitNode = langDoc.DocumentElement.SelectSingleNode("/application/unit")
+            settingsDoc = New XmlDocument
+            settingsDoc.XmlResolver = Nothing
+            settingsDoc.Load("ERG2008.xml")
+            langNode = settingsDoc.DocumentElement.SelectSingleNode("/application/language")
+            splashNode = settingsDoc.DocumentElement.SelectSingleNode("/application/splash")
+            printNode = settingsDoc.DocumentElement.SelectSingleNode("/application/print")
+            unitNode = settingsDoc.DocumentElement.SelectSingleNode("/application/unit")
 
             'Read the language if it exists
-            If m_lang Then
+            If readLanguage Then
                 ' A language value other than ENG, FRA or SPA leaves both selectedLanguage and the
                 ' saved setting unchanged.
                 Select Case langNode.InnerText
@@ -1015,11 +1011,10 @@ Partial Public Class frmMain
             'Store the unit type on the units button
             tsbtnUnits.Tag = appUnits
 
-            langDoc = Nothing
+            settingsDoc = Nothing
             langNode = Nothing
             splashNode = Nothing
             printNode = Nothing
-            toolbarNode = Nothing
             unitNode = Nothing
 
         Catch ex As Exception

@@ -159,9 +159,7 @@ Partial Public Class frmMain
 
                     ' Only the ENG, FRA and SPA codes build text. Any other selectedLanguage
                     ' leaves Message and Caption empty while noResults is still set.
-                    Dim localLang As String = selectedLanguage
-
-                    Select Case localLang
+                    Select Case selectedLanguage
                         Case "ENG"
                             Caption = "Search criteria:"
                             Message = searchCriteria & " produced no results." & vbCrLf & "Verify your criteria."
@@ -183,9 +181,7 @@ Partial Public Class frmMain
                     If lstGuidePages.Items.Count <= 0 Then
                         noResults = True
 
-                        Dim localLang As String = selectedLanguage
-
-                        Select Case localLang
+                        Select Case selectedLanguage
                             Case "ENG"
                                 Caption = "Search criteria:"
                                 Message = searchCriteria & " produced no results." & vbCrLf & "Verify your criteria."
@@ -208,9 +204,7 @@ Partial Public Class frmMain
                     ' Otherwise materials matched but none is in this table, so a TIH-specific
                     ' message is used.
                     If dgvBlue.RowCount = 0 Then
-                        Dim localLang As String = selectedLanguage
-
-                        Select Case localLang
+                        Select Case selectedLanguage
                             Case "ENG"
                                 Caption = "Search criteria:"
                                 Message = searchCriteria & " produced no results." & vbCrLf & "Verify your criteria."
@@ -222,9 +216,7 @@ Partial Public Class frmMain
                                 Message = searchCriteria & " no ha producido resultados." & vbCrLf & "Verifique sus criterios."
                         End Select
                     Else
-                        Dim localLang As String = selectedLanguage
-
-                        Select Case localLang
+                        Select Case selectedLanguage
                             Case "ENG"
                                 Caption = "Search criteria:"
                                 ' ShowPopUp turns the ":^" marker into a colon followed by a blank
@@ -249,9 +241,7 @@ Partial Public Class frmMain
                     ' This is the same two-level test as the TIH branch: an empty dgvBlue means no
                     ' match anywhere, otherwise only the water-reactive table is empty.
                     If dgvBlue.RowCount = 0 Then
-                        Dim localLang As String = selectedLanguage
-
-                        Select Case localLang
+                        Select Case selectedLanguage
                             Case "ENG"
                                 Caption = "Search criteria:"
                                 Message = searchCriteria & " produced no results." & vbCrLf & "Verify your criteria."
@@ -265,9 +255,7 @@ Partial Public Class frmMain
 
 
                     Else
-                        Dim localLang As String = selectedLanguage
-
-                        Select Case localLang
+                        Select Case selectedLanguage
                             Case "ENG"
                                 Caption = "Search criteria:"
                                 Message = "There are no Water Reactive results for this criteria:^" & vbCrLf & vbCrLf & searchCriteria
@@ -289,9 +277,7 @@ Partial Public Class frmMain
                     ' This is the same two-level test for the chemical warfare table: generic text
                     ' when dgvBlue is empty, table-specific text when only this grid is empty.
                     If dgvBlue.RowCount = 0 Then
-                        Dim localLang As String = selectedLanguage
-
-                        Select Case localLang
+                        Select Case selectedLanguage
                             Case "ENG"
                                 Caption = "Search criteria:"
                                 Message = searchCriteria & " produced no results." & vbCrLf & "Verify your criteria."
@@ -304,9 +290,7 @@ Partial Public Class frmMain
                         End Select
 
                     Else
-                        Dim localLang As String = selectedLanguage
-
-                        Select Case localLang
+                        Select Case selectedLanguage
                             Case "ENG"
                                 Caption = "Search criteria:"
                                 Message = "There are no Chemical Warfare results for this criteria:^" & vbCrLf & vbCrLf & searchCriteria
@@ -518,7 +502,6 @@ Partial Public Class frmMain
 
         Dim ERGLab As New System.Windows.Forms.Label
 
-        labelFontStyle = New FontStyle
         ' Hovering shows the label's text enlarged beside the panel through ERGText_Hover.
         AddHandler ERGLab.MouseHover, AddressOf ERGText_Hover
 
@@ -568,7 +551,7 @@ Partial Public Class frmMain
         Dim ERGNewPic As New PictureControl.ucPic(ERGImage)
 
         ERGNewPic.Tag = ERGImage
-        AddHandler ERGNewPic.PictureDoubleClick, AddressOf ERGPicture_Click
+        AddHandler ERGNewPic.PictureDoubleClick, AddressOf ERGPicture_DoubleClick
         ' Right-click and hover both show the large preview, while double-click opens the guide
         ' page.
         AddHandler ERGNewPic.PictureRightClick, AddressOf ERGPicture_MouseHover
@@ -630,7 +613,7 @@ Partial Public Class frmMain
     ''' Repeats the preview steps of the hover handler and then opens the guide page for the image's
     ''' guide number.
     ''' </summary>
-    Public Sub ERGPicture_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Public Sub ERGPicture_DoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim imageTag As clsERGImage = sender.tag
 
         blankMaterial.GuideNumber = imageTag.ERGGuideNumber
@@ -728,7 +711,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Lets the enlarged preview act like the image it shows. The record in its Tag, set by the
     ''' hover or click handlers, supplies the guide number, and the same -99 check and steps as
-    ''' ERGPicture_Click follow.
+    ''' ERGPicture_DoubleClick follow.
     ''' </summary>
     Private Sub picLarge_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picLarge.MouseDoubleClick
         Dim imageTag As clsERGImage = sender.tag

@@ -124,7 +124,7 @@ Partial Public Class frmMain
         Dim hazmatMessage As String = ""
         Dim hazmatCaption As String = ""
         Dim hazmatButtonText As String = ""
-        Dim WELVITIAMessages As frmMessageBox
+        Dim PolymerMessage As frmMessageBox
 
         If e.RowIndex >= 0 Then
 
@@ -159,10 +159,10 @@ Partial Public Class frmMain
                                 hazmatMessage = "ADVERTENCIA: Este material tiende a presentar riesgo de polimerización explosiva."
                                 hazmatButtonText = "OK"
                         End Select
-                        WELVITIAMessages = New frmMessageBox(hazmatMessage, hazmatCaption, hazmatButtonText, Windows.Forms.DialogResult.OK, "", Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
-                        WELVITIAMessages.ShowDialog()
-                        WELVITIAMessages.Dispose()
-                        WELVITIAMessages = Nothing
+                        PolymerMessage = New frmMessageBox(hazmatMessage, hazmatCaption, hazmatButtonText, Windows.Forms.DialogResult.OK, "", Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
+                        PolymerMessage.ShowDialog()
+                        PolymerMessage.Dispose()
+                        PolymerMessage = Nothing
                     End If
 
                     'Water Reactivity
@@ -326,10 +326,9 @@ Partial Public Class frmMain
     Private Sub dgvWater_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvWater.CellMouseDown
         If e.Button = MouseButtons.Right Then
             ' PointToClient turns the screen cursor position into coordinates inside the grid,
-            ' which is what Show(control, point) takes, so the menu opens at the cursor even
-            ' though the variable is named screenPoint.
-            Dim screenPoint As Point = dgvWater.PointToClient(Control.MousePosition)
-            cmsDataGridView.Show(dgvWater, screenPoint)
+            ' which is what Show(control, point) takes, so the menu opens at the cursor.
+            Dim clientPoint As Point = dgvWater.PointToClient(Control.MousePosition)
+            cmsDataGridView.Show(dgvWater, clientPoint)
         End If
     End Sub
 
@@ -417,7 +416,7 @@ Partial Public Class frmMain
         Dim hazmatMessage As String = ""
         Dim hazmatCaption As String = ""
         Dim hazmatButtonText As String = ""
-        Dim WELVITIAMessages As frmMessageBox
+        Dim PolymerMessage As frmMessageBox
 
         If e.RowIndex >= 0 Then
 
@@ -455,9 +454,9 @@ Partial Public Class frmMain
 
                 ' Built with the same arguments as the water grid's warning, so both grids show
                 ' the same dialog layout.
-                WELVITIAMessages = New frmMessageBox(hazmatMessage, hazmatCaption, hazmatButtonText, Windows.Forms.DialogResult.OK, "", Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
-                WELVITIAMessages.ShowDialog()
-                WELVITIAMessages.Dispose()
+                PolymerMessage = New frmMessageBox(hazmatMessage, hazmatCaption, hazmatButtonText, Windows.Forms.DialogResult.OK, "", Windows.Forms.DialogResult.Cancel, 300, 120, True, "ENG", False)
+                PolymerMessage.ShowDialog()
+                PolymerMessage.Dispose()
             End If
 
             Call WriteHistory(dG) 'Adds selected DG to history

@@ -93,7 +93,7 @@ Partial Public Class frmMain
     Private searchCriteria As New ArrayList
 
     ' Class to hold switching languages
-    Private switchLanguage As Object = New clsSwitchLanguage
+    Private switchLanguage As New clsSwitchLanguage
 
     'splash screen
     Private splashpage As Boolean

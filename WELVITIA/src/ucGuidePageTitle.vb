@@ -29,51 +29,51 @@ Public Class ucGuidePageTitle
         Set(ByVal Value As libERG.clsDangerousGood)
             'first set the dangerous good
 
-            Dim polymativeText As String = ""
+            Dim polymerizationText As String = ""
             ' Each branch picks the warning wording and the ID prefix ("ID No." in English, "NIP"
             ' in French and Spanish); the height and icon steps below run whatever the language.
             Select Case selectedLanguage
                 Case "ENG"
                     If Value.Polymerization = True Then
-                        polymativeText = "Explosive Polymerization Hazard"
+                        polymerizationText = "Explosive Polymerization Hazard"
                     Else
-                        polymativeText = ""
+                        polymerizationText = ""
                     End If
                     lblTitle.Text = "GUIDE" & Chr(13) & Value.GuideNumber.ToString
                     ' A UN of "-1" marks a material without an ID number, e.g. Name "Chlorine", UN
                     ' "1017", no polymerization gives "Chlorine ( ID No. 1017) ", while UN "-1"
                     ' gives "Chlorine ".
                     If Value.UN <> "-1" Then
-                        lblChemical.Text = Value.Name & " ( ID No. " & Value.UN & ") " & polymativeText
+                        lblChemical.Text = Value.Name & " ( ID No. " & Value.UN & ") " & polymerizationText
                     Else
-                        lblChemical.Text = Value.Name & " " & polymativeText
+                        lblChemical.Text = Value.Name & " " & polymerizationText
                     End If
 
                 Case "FRA"
                     If Value.Polymerization = True Then
-                        polymativeText = "Risque de polymérisation explosive"
+                        polymerizationText = "Risque de polymérisation explosive"
                     Else
-                        polymativeText = ""
+                        polymerizationText = ""
                     End If
 
                     lblTitle.Text = "GUIDE" & Chr(13) & Value.GuideNumber.ToString
                     If Value.UN <> "-1" Then
-                        lblChemical.Text = Value.Name & " ( NIP " & Value.UN & ") " & polymativeText
+                        lblChemical.Text = Value.Name & " ( NIP " & Value.UN & ") " & polymerizationText
                     Else
-                        lblChemical.Text = Value.Name & " " & polymativeText
+                        lblChemical.Text = Value.Name & " " & polymerizationText
                     End If
                 Case "SPA"
                     'here I'm using spanish
                     If Value.Polymerization = True Then
-                        polymativeText = "Riesgo de polimerización explosiva"
+                        polymerizationText = "Riesgo de polimerización explosiva"
                     Else
-                        polymativeText = ""
+                        polymerizationText = ""
                     End If
                     lblTitle.Text = "GUIA" & Chr(13) & Value.GuideNumber.ToString
                     If Value.UN <> "-1" Then
-                        lblChemical.Text = Value.Name & " ( NIP " & Value.UN & ") " & polymativeText
+                        lblChemical.Text = Value.Name & " ( NIP " & Value.UN & ") " & polymerizationText
                     Else
-                        lblChemical.Text = Value.Name & " " & polymativeText
+                        lblChemical.Text = Value.Name & " " & polymerizationText
                     End If
             End Select
 
