@@ -39,7 +39,7 @@ Public Class ucGuidePageTitle
                     Else
                         polymerizationText = ""
                     End If
-                    lblTitle.Text = "GUIDE" & Chr(13) & Value.GuideNumber.ToString
+                    lblTitle.Text = "GUIDE" & vbCr & Value.GuideNumber.ToString
                     ' A UN of "-1" marks a material without an ID number, e.g. Name "Chlorine", UN
                     ' "1017", no polymerization gives "Chlorine ( ID No. 1017) ", while UN "-1"
                     ' gives "Chlorine ".
@@ -56,7 +56,7 @@ Public Class ucGuidePageTitle
                         polymerizationText = ""
                     End If
 
-                    lblTitle.Text = "GUIDE" & Chr(13) & Value.GuideNumber.ToString
+                    lblTitle.Text = "GUIDE" & vbCr & Value.GuideNumber.ToString
                     If Value.UN <> "-1" Then
                         lblChemical.Text = Value.Name & " ( NIP " & Value.UN & ") " & polymerizationText
                     Else
@@ -69,7 +69,7 @@ Public Class ucGuidePageTitle
                     Else
                         polymerizationText = ""
                     End If
-                    lblTitle.Text = "GUIA" & Chr(13) & Value.GuideNumber.ToString
+                    lblTitle.Text = "GUIA" & vbCr & Value.GuideNumber.ToString
                     If Value.UN <> "-1" Then
                         lblChemical.Text = Value.Name & " ( NIP " & Value.UN & ") " & polymerizationText
                     Else
@@ -116,7 +116,7 @@ Public Class ucGuidePageTitle
         Get
             ' Joins the two-line guide text into one line, e.g. "GUIDE" + CR + "128" gives "GUIDE
             ' 128".
-            Return lblTitle.Text.Replace(Chr(13), " ")
+            Return lblTitle.Text.Replace(vbCr, " ")
         End Get
     End Property
 
