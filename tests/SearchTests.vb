@@ -128,6 +128,12 @@ Public Class SearchTests
         Assert.Equal({"O'Hara's reagent"}, Column(form.dgvBlue, "dangerous_good_name_txt"))
         form.btnClearSearch.PerformClick()
 
+        ' A name with an asterisk, which the filter drops.
+        form.txtCriteria.Text = "toxi*"
+        Assert.Empty(Answering({True}, Sub() form.btnAdd.PerformClick()))
+        Assert.Equal({"Toxigas A", "Toxigas B"}, Column(form.dgvBlue, "dangerous_good_name_txt"))
+        form.btnClearSearch.PerformClick()
+
         form.btnCloseSearch.PerformClick()
         Assert.False(form.pnlSearch.Visible)
         CloseMainWindow(form)

@@ -118,10 +118,11 @@ Public Class clsWELVITIAData
     Public Function CheckName(ByVal MaterialName As String) As Boolean
         Dim tempMaterialTable As DataTable = Me.Material.GetMaterialTable
         Try
-            ' Matches any name that contains the text, using LIKE '%text%'. Single quotes are
-            ' doubled so that an apostrophe in the name stays inside the filter literal, and
-            ' [, ], * and % are put in brackets so that they match themselves.
-            Dim result() As DataRow = tempMaterialTable.Select("dangerous_good_name_txt like '%" & Text.RegularExpressions.Regex.Replace(Replace(MaterialName, "'", "''"), "[\[\]*%]", "[$0]") & "%'")
+            ' Matches any name that contains the text, using LIKE '%text%'. Asterisks are dropped,
+            ' as the grid's filter drops them, single quotes are doubled so that an apostrophe in
+            ' the name stays inside the filter literal, and [, ] and % are put in brackets so that
+            ' they match themselves.
+            Dim result() As DataRow = tempMaterialTable.Select("dangerous_good_name_txt like '%" & Text.RegularExpressions.Regex.Replace(Replace(Replace(MaterialName, "*", ""), "'", "''"), "[\[\]%]", "[$0]") & "%'")
 
             If result.Length > 0 Then
                 Return True
